@@ -593,7 +593,7 @@ serr:
     End Sub
 
 
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
 
         Dim nyuuryoku_yoko_su As Integer
         Dim nyuuryoku_tate_su As Integer

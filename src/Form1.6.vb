@@ -639,7 +639,7 @@ Partial Friend Class Form1
 
     End Sub
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs)
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim s_h As Integer
         Dim s_w As Integer
         s_h = Screen.PrimaryScreen.WorkingArea.Height

@@ -42,7 +42,7 @@ Partial Class Form1
     Dim xyxyxyxy As String
     Dim yzyzyzyzy As String
 
-    Private Sub Form1_Shown(sender As Object, e As EventArgs)
+    Private Sub Form1_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
         Dim drv_char(90) As String
         Dim drv_char_buff(10) As String

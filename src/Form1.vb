@@ -3,6 +3,47 @@ Imports System.IO
 Partial Friend Class Form1
     Inherits System.Windows.Forms.Form
 
+    Public Const kijutu_waku_su_max As Integer = 100    '記述式の枠数の上限
+    Public kijutu_waku_select(kijutu_waku_su_max) As Integer
+    Public kekka_su As Integer
+    Public groupe_cng As Boolean
+
+    Const HWND_TOPMOST As Integer = -1
+    Const HWND_NOTOPMOST As Integer = -2
+    Const SWP_NOSIZE As Integer = &H1
+    Const SWP_NOMOVE As Integer = &H2
+    Const SWP_SHOWWINDOW As Integer = &H40
+    Const color_unset As Integer = -1
+
+    Dim tit As String
+    Dim t_f_flg As Boolean
+    Dim grid_flg As Boolean
+    Dim tyudan_flg As Boolean
+    Dim sekisann_maisu As Integer
+    Dim pctsource_size As Integer
+    Dim paper_size_index As Integer
+    Dim dj As Integer
+    Dim uux(4) As Double
+    Dim seikai_saikadan_mark_or_not() As Boolean
+    Dim chk_flg As Boolean
+    Dim seikai_saikadan_no_ue_hidarihasi As Boolean
+    Dim get_pos_cnt As Integer
+    Dim markunifofile_name As String
+    Dim start_form_width As Integer
+    Dim start_form_height As Integer
+    Dim b_flg As Boolean
+
+    Public Sub New()
+        ReDim corner_x(4), corner_y(4), vvx(4), uuy(4), vvy(4), aa(4), bb(4)
+        ReDim border_x(81, 2), b_or_w(Max_groupe_count, 20), groupe(Max_groupe_count, 3)
+        ReDim kijutuwaku_x_1(kijutu_waku_su_max), kijutuwaku_x_2(kijutu_waku_su_max)
+        ReDim kijutuwaku_y_1(kijutu_waku_su_max), kijutuwaku_y_2(kijutu_waku_su_max)
+        ReDim kijutu_tokuten(kijutu_waku_su_max), kijutu_bubun_ten(kijutu_waku_su_max)
+        ReDim kaiki_x(100), kaiki_y(100), col_balance(col_count)
+        blank_code = "0"
+        InitializeComponent()
+    End Sub
+
     Public Sub Set_ini()
         Dim i As Integer
         Dim Dir, Dir2 As String
