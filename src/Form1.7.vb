@@ -813,7 +813,7 @@ Exit_Sub:
         If file_syu = "pdf" Then
             Dim pc As String = My.Computer.Info.OSFullName
             ' Reads the version number that follows "Microsoft Windows " in the OS name.
-            If pc.Substring(0, 17) = "Microsoft Windows" Then
+            If pc.StartsWith("Microsoft Windows") Then
                 If Val(pc.Substring(18, 3)) < 10 Then
                     MsgBox("この手続き(PDFから画像を抽出)は Windows 10 以上以外では行えません。")
                     multiimage_to_img = -1

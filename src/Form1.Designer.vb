@@ -379,10 +379,9 @@ Partial Class Form1
         'Label21
         '
         Me.Label21.ForeColor = System.Drawing.Color.Red
-        Me.Label21.AutoSize = True
-        Me.Label21.Location = New System.Drawing.Point(850, 20)
+        Me.Label21.Location = New System.Drawing.Point(850, 30)
         Me.Label21.Name = "Label21"
-        Me.Label21.Size = New System.Drawing.Size(300, 18)
+        Me.Label21.Size = New System.Drawing.Size(330, 30)
         Me.Label21.Text = "試用版です（採点・表示は合計10枚まで）"
         '
         'LinkLabel2

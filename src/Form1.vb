@@ -603,7 +603,7 @@ fin:
         End If
     End Function
 
-    Private Sub make_saving_folder()
+    Friend Sub make_saving_folder()
         '*****************************************************
         '採点結果一式を入れるフォルダーの作成
         '*****************************************************
@@ -678,7 +678,7 @@ fin:
     ''' compared with two values derived from lI(7) and lI(2). Non-digits count as 0. Any other
     ''' length leaves w at 0.
     ''' </summary>
-    Private Function chk_pass(path As String) As Boolean
+    Friend Function chk_pass(path As String) As Boolean
         Dim i, w As Integer
         Dim chk As Boolean
         Dim dri As String

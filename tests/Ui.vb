@@ -1,0 +1,105 @@
+Imports System.IO
+Imports System.Reflection
+
+' Test helpers: the program's forms run on the test thread; a timer answers the modal dialogs
+' and message boxes that the program opens, in the order the test queued the answers.
+Module Ui
+    Private ReadOnly replies As New Queue(Of Func(Of Form, Boolean))
+    Public ReadOnly Messages As New List(Of String)
+    Public MsgAnswers As New Queue(Of DialogResult)
+    Private WithEvents ticker As Timer
+
+    Public ReadOnly Sheets As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "shared", "sheets"))
+    Public ReadOnly ProgramDir As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "src", "bin", "Debug", "net48"))
+
+    ' A fresh settings folder and fresh default instances for each test.
+    Public Function Start(Optional answerLicence As Boolean = True) As lanrero.Form1
+        Reset()
+        Dim home = Path.Combine(Path.GetTempPath(), "lanrero-test-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(home)
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", home)
+        Directory.SetCurrentDirectory(ProgramDir)
+        Messages.Clear()
+        MsgAnswers.Clear()
+        replies.Clear()
+        If answerLicence Then Reply(Of lanrero.Dialog4)(Sub(d) d.Cancel_Button.PerformClick())
+        Dim f = lanrero.My.MyProject.Forms.Form1
+        f.Show()
+        Pump(1500)
+        Return f
+    End Function
+
+    Public ReadOnly Property ConfigDir As String
+        Get
+            Return Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+        End Get
+    End Property
+
+    ' Queues an action for the next modal form of type T.
+    Public Sub Reply(Of T As Form)(act As Action(Of T))
+        replies.Enqueue(Function(f As Form)
+                            If TypeOf f Is T Then act(DirectCast(f, T)) : Return True
+                            Return False
+                        End Function)
+        EnsureTicker()
+    End Sub
+
+    Public Sub Pump(ms As Integer)
+        EnsureTicker()
+        Dim sw = Diagnostics.Stopwatch.StartNew()
+        While sw.ElapsedMilliseconds < ms
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    Private Sub EnsureTicker()
+        If ticker Is Nothing Then
+            ticker = New Timer With {.Interval = 100}
+            ticker.Start()
+        End If
+    End Sub
+
+    Private Sub ticker_Tick(sender As Object, e As EventArgs) Handles ticker.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name = "MessageBoxForm" Then
+                If Not f.Visible Then Continue For
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                Dim buttons = CType(f.GetType().GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), MessageBoxButtons)
+                If MsgAnswers.Count > 0 Then
+                    f.DialogResult = MsgAnswers.Dequeue()
+                ElseIf buttons = MessageBoxButtons.YesNo OrElse buttons = MessageBoxButtons.YesNoCancel Then
+                    f.DialogResult = DialogResult.Yes
+                Else
+                    f.DialogResult = DialogResult.OK
+                End If
+            ElseIf f.Modal AndAlso f.Visible AndAlso replies.Count > 0 Then
+                If replies.Peek()(f) Then replies.Dequeue()
+            End If
+        Next
+    End Sub
+
+    ' Disposes every form the program made, so that the next test starts from the designer state.
+    Public Sub Reset()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Dispose()
+        Next
+        Dim forms = lanrero.My.MyProject.Forms
+        For Each fi In forms.GetType().GetFields(BindingFlags.Public Or BindingFlags.Instance)
+            If fi.Name.StartsWith("m_") Then
+                Dim v = TryCast(fi.GetValue(forms), Form)
+                If v IsNot Nothing Then v.Dispose()
+                fi.SetValue(forms, Nothing)
+            End If
+        Next
+    End Sub
+
+    ' Calls a private member of a form by name.
+    Public Function Invoke(target As Object, name As String, ParamArray args() As Object) As Object
+        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
+    End Function
+
+    Public Function Field(target As Object, name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(target)
+    End Function
+End Module
