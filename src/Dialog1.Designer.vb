@@ -28,14 +28,11 @@ Partial Class Dialog1
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.TextBox1 = New System.Windows.Forms.TextBox()
         Me.RadioButton1 = New System.Windows.Forms.RadioButton()
-        Me.Label1 = New System.Windows.Forms.Label()
         Me.RadioButton3 = New System.Windows.Forms.RadioButton()
         Me.TextBox2 = New System.Windows.Forms.TextBox()
-        Me.Label2 = New System.Windows.Forms.Label()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.RadioButton4 = New System.Windows.Forms.RadioButton()
         Me.TextBox3 = New System.Windows.Forms.TextBox()
-        Me.Label3 = New System.Windows.Forms.Label()
         Me.RadioButton2 = New System.Windows.Forms.RadioButton()
         Me.RadioButton5 = New System.Windows.Forms.RadioButton()
         Me.TableLayoutPanel1.SuspendLayout()
@@ -50,7 +47,7 @@ Partial Class Dialog1
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(124, 190)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(127, 198)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
@@ -80,35 +77,32 @@ Partial Class Dialog1
         '
         Me.GroupBox1.Controls.Add(Me.TextBox1)
         Me.GroupBox1.Controls.Add(Me.RadioButton1)
-        Me.GroupBox1.Controls.Add(Me.Label1)
         Me.GroupBox1.Controls.Add(Me.RadioButton3)
         Me.GroupBox1.Controls.Add(Me.TextBox2)
-        Me.GroupBox1.Controls.Add(Me.Label2)
         Me.GroupBox1.Controls.Add(Me.Label5)
         Me.GroupBox1.Controls.Add(Me.RadioButton4)
         Me.GroupBox1.Controls.Add(Me.TextBox3)
-        Me.GroupBox1.Controls.Add(Me.Label3)
         Me.GroupBox1.Controls.Add(Me.RadioButton2)
         Me.GroupBox1.Controls.Add(Me.RadioButton5)
-        Me.GroupBox1.Location = New System.Drawing.Point(6, 4)
+        Me.GroupBox1.Location = New System.Drawing.Point(3, 3)
         Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Size = New System.Drawing.Size(264, 180)
+        Me.GroupBox1.Size = New System.Drawing.Size(218, 138)
         Me.GroupBox1.TabIndex = 0
         Me.GroupBox1.TabStop = False
-        Me.GroupBox1.Text = "配点の指定"
+        Me.GroupBox1.Text = "配点"
         '
         'TextBox1
         '
-        Me.TextBox1.Location = New System.Drawing.Point(170, 20)
+        Me.TextBox1.Location = New System.Drawing.Point(164, 15)
         Me.TextBox1.Name = "TextBox1"
-        Me.TextBox1.Size = New System.Drawing.Size(40, 19)
+        Me.TextBox1.Size = New System.Drawing.Size(30, 19)
         Me.TextBox1.TabIndex = 1
         '
         'RadioButton1
         '
         Me.RadioButton1.AutoSize = True
         Me.RadioButton1.Checked = True
-        Me.RadioButton1.Location = New System.Drawing.Point(8, 21)
+        Me.RadioButton1.Location = New System.Drawing.Point(6, 17)
         Me.RadioButton1.Name = "RadioButton1"
         Me.RadioButton1.Size = New System.Drawing.Size(71, 16)
         Me.RadioButton1.TabIndex = 0
@@ -116,93 +110,66 @@ Partial Class Dialog1
         Me.RadioButton1.Text = "通常配点"
         Me.RadioButton1.UseVisualStyleBackColor = True
         '
-        'Label1
-        '
-        Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(213, 23)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(17, 12)
-        Me.Label1.TabIndex = 2
-        Me.Label1.Text = "点"
-        '
         'RadioButton3
         '
         Me.RadioButton3.AutoSize = True
-        Me.RadioButton3.Location = New System.Drawing.Point(8, 51)
+        Me.RadioButton3.Location = New System.Drawing.Point(6, 41)
         Me.RadioButton3.Name = "RadioButton3"
         Me.RadioButton3.Size = New System.Drawing.Size(155, 16)
-        Me.RadioButton3.TabIndex = 3
+        Me.RadioButton3.TabIndex = 2
         Me.RadioButton3.Text = "(OR配点) 1つ正解ごとに"
         Me.RadioButton3.UseVisualStyleBackColor = True
         '
         'TextBox2
         '
-        Me.TextBox2.Location = New System.Drawing.Point(170, 50)
+        Me.TextBox2.Location = New System.Drawing.Point(164, 39)
         Me.TextBox2.Name = "TextBox2"
-        Me.TextBox2.Size = New System.Drawing.Size(40, 19)
-        Me.TextBox2.TabIndex = 4
-        '
-        'Label2
-        '
-        Me.Label2.AutoSize = True
-        Me.Label2.Location = New System.Drawing.Point(213, 53)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(17, 12)
-        Me.Label2.TabIndex = 5
-        Me.Label2.Text = "点"
+        Me.TextBox2.Size = New System.Drawing.Size(30, 19)
+        Me.TextBox2.TabIndex = 3
         '
         'Label5
         '
         Me.Label5.AutoSize = True
-        Me.Label5.Location = New System.Drawing.Point(232, 53)
+        Me.Label5.Location = New System.Drawing.Point(196, 42)
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(19, 12)
-        Me.Label5.TabIndex = 6
+        Me.Label5.TabIndex = 4
         Me.Label5.Text = "×2"
         '
         'RadioButton4
         '
         Me.RadioButton4.AutoSize = True
-        Me.RadioButton4.Location = New System.Drawing.Point(8, 81)
+        Me.RadioButton4.Location = New System.Drawing.Point(6, 65)
         Me.RadioButton4.Name = "RadioButton4"
         Me.RadioButton4.Size = New System.Drawing.Size(155, 16)
-        Me.RadioButton4.TabIndex = 7
+        Me.RadioButton4.TabIndex = 5
         Me.RadioButton4.Text = "(OR配点) 2つ正解で配点→"
         Me.RadioButton4.UseVisualStyleBackColor = True
         '
         'TextBox3
         '
-        Me.TextBox3.Location = New System.Drawing.Point(170, 80)
+        Me.TextBox3.Location = New System.Drawing.Point(164, 63)
         Me.TextBox3.Name = "TextBox3"
-        Me.TextBox3.Size = New System.Drawing.Size(40, 19)
-        Me.TextBox3.TabIndex = 8
-        '
-        'Label3
-        '
-        Me.Label3.AutoSize = True
-        Me.Label3.Location = New System.Drawing.Point(213, 83)
-        Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(17, 12)
-        Me.Label3.TabIndex = 9
-        Me.Label3.Text = "点"
+        Me.TextBox3.Size = New System.Drawing.Size(30, 19)
+        Me.TextBox3.TabIndex = 6
         '
         'RadioButton2
         '
         Me.RadioButton2.AutoSize = True
-        Me.RadioButton2.Location = New System.Drawing.Point(8, 115)
+        Me.RadioButton2.Location = New System.Drawing.Point(6, 91)
         Me.RadioButton2.Name = "RadioButton2"
         Me.RadioButton2.Size = New System.Drawing.Size(119, 16)
-        Me.RadioButton2.TabIndex = 10
+        Me.RadioButton2.TabIndex = 7
         Me.RadioButton2.Text = "除外 (配点しない)"
         Me.RadioButton2.UseVisualStyleBackColor = True
         '
         'RadioButton5
         '
         Me.RadioButton5.AutoSize = True
-        Me.RadioButton5.Location = New System.Drawing.Point(8, 145)
+        Me.RadioButton5.Location = New System.Drawing.Point(6, 115)
         Me.RadioButton5.Name = "RadioButton5"
         Me.RadioButton5.Size = New System.Drawing.Size(143, 16)
-        Me.RadioButton5.TabIndex = 11
+        Me.RadioButton5.TabIndex = 8
         Me.RadioButton5.Text = "削除 (正解から消去)"
         Me.RadioButton5.UseVisualStyleBackColor = True
         '
@@ -235,14 +202,11 @@ Partial Class Dialog1
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
     Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
-    Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
-    Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents RadioButton4 As System.Windows.Forms.RadioButton
     Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
-    Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton
     Friend WithEvents RadioButton5 As System.Windows.Forms.RadioButton
 End Class

@@ -410,8 +410,8 @@ read_err:
 		Dim res As DialogResult
 		Dim page_no As Integer
 
-		dlgOpen.Filter = org_f_9
-		dlgOpen.FileName = org_f_10
+		dlgOpen.Filter = org_f_0
+		dlgOpen.FileName = org_f_1
 		dlgOpen.Multiselect = False
 		res = dlgOpen.ShowDialog()
 		If res = System.Windows.Forms.DialogResult.Cancel Then

@@ -311,7 +311,8 @@ jp:
 
         fnam = seikaifilenam
         Dim form_ As Integer
-        ' Strips everything up to the last backslash, leaving the bare file name.
+        ' Strips everything up to the last backslash, and then any folder the system's own
+        ' separator names, leaving the bare file name.
         Do
             form_ = InStr(fnam, "\")
             If form_ > 0 Then
@@ -320,6 +321,7 @@ jp:
                 Exit Do
             End If
         Loop
+        fnam = System.IO.Path.GetFileName(fnam)
 
         Do
             If System.IO.File.Exists(Form3.Label1.Text & "\" & gyou_nams & "(読取り済みの正解)" & fnam) Then

@@ -106,8 +106,8 @@ Partial Friend Class Form1
 
 		v(0) = False
 		v(1) = True
-		dlgOpen.Filter = org_f_9
-		dlgOpen.FileName = org_f_10
+		dlgOpen.Filter = org_f_0
+		dlgOpen.FileName = org_f_1
 		dlgOpen.Multiselect = True
 		dlgOpen.Title = "登録済みの配点データに従って採点するマークシート画像ファイル(BMP,JPG,GIF,PNG,PDF,ZIP,TIF)を指定してください" & vbCrLf
 		' ダイアログのタイトルを指定

@@ -44,6 +44,38 @@ Module Ui
         EnsureTicker()
     End Sub
 
+    ' Queues an answer for the next modal form it accepts (it returns True when it acted).
+    Public Sub Reply(act As Func(Of Form, Boolean))
+        replies.Enqueue(act)
+        EnsureTicker()
+    End Sub
+
+    ' Answers the next open-file dialog with these files.
+    Public Sub ChooseFiles(dlg As FileDialog, ParamArray files() As String)
+        Dim seen As Diagnostics.Stopwatch = Nothing
+        Reply(Function(f As Form)
+                  If f.GetType().Name <> "DialogForm" Then Return False
+                  ' Mono's file dialog hangs when it is closed while it still lists the folder.
+                  If seen Is Nothing Then seen = Diagnostics.Stopwatch.StartNew()
+                  If seen.ElapsedMilliseconds < 1500 Then Return False
+                  Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+                  Dim names = If(files.Length = 1, files(0), String.Join(" ", files.Select(Function(n) """" & n & """")))
+                  CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = names
+                  CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
+                  Return True
+              End Function)
+    End Sub
+
+    ' Files written into the session folder (Form3.Label1); under Mono their names hold the folder with "\".
+    Public Function SessionFiles() As String()
+        Dim folder = lanrero.My.MyProject.Forms.Form3.Label1.Text
+        Return Directory.GetFiles(Path.GetDirectoryName(folder)).Where(Function(p) p.StartsWith(folder & "\")).Select(Function(p) p.Substring(folder.Length + 1)).ToArray()
+    End Function
+
+    Public Sub ClickLink(link As LinkLabel)
+        Invoke(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
+    End Sub
+
     Public Sub Pump(ms As Integer)
         EnsureTicker()
         Dim sw = Diagnostics.Stopwatch.StartNew()
