@@ -879,14 +879,15 @@ Partial Friend Class Form1
 					msg = img_file
 					l = Len(msg)
 
-					' The directory and extension are stripped by hand. The JPEG name then gets
-					' "N_" prefixes until it is unused.
+					' The directory and extension are stripped by hand (a folder that the system's own
+					' separator names goes too). The JPEG name then gets "N_" prefixes until it is unused.
 					For j = l To 1 Step -1
 						If Mid(msg, j, 1) = "\" Or Mid(msg, j, 1) = ":" Then
 							msg = Strings.Right(msg, l - j)
 							Exit For
 						End If
 					Next j
+					msg = Path.GetFileName(msg)
 
 					l = Len(msg)
 
