@@ -1,29 +1,13 @@
 Imports System.IO
 
 Public Class GradingTests
-    ' Reads the sample key, gives every key row 1 point in the points form (Form6) and grades sheets.
-    Private Function ReadKeyAndGrade(ParamArray sheets() As String) As lanrero.Form1
-        Dim f = Ui.Start()
-        lanrero.My.MyProject.Forms.Form3.Button2.PerformClick()
-        Ui.ChooseFiles(f.dlgOpen, Path.Combine(Ui.Sheets, "t0_key_id00000.png"))
-        Ui.Reply(Of lanrero.Dialog3)(Sub(d) d.OK_Button.PerformClick())
-        Ui.ClickLink(f.LinkLabel1)
-        Ui.Pump(300)
-        lanrero.My.MyProject.Forms.Form6.Button4.PerformClick()
-        lanrero.My.MyProject.Forms.Form6.Button1.PerformClick()
-        Ui.ChooseFiles(f.dlgOpen, sheets.Select(Function(s) Path.Combine(Ui.Sheets, s)).ToArray())
-        Ui.ClickLink(f.LinkLabel15)
-        Ui.Pump(300)
-        Return f
-    End Function
-
     Private Function SessionText(name As String) As String()
         Return File.ReadAllLines(lanrero.My.MyProject.Forms.Form3.Label1.Text & "\" & name)
     End Function
 
     <Fact>
     Public Sub LinkLabel15_ScoresSheets_WritesCsvAndImages()
-        Dim f = ReadKeyAndGrade("t0_student1_id12345.png", "t0_student2_id20481.png", "t0_student3_id31007.png", "t0_student5_id59999_rot-1.5.png")
+        Dim f = Ui.ReadKeyAndGrade("t0_student1_id12345.png", "t0_student2_id20481.png", "t0_student3_id31007.png", "t0_student5_id59999_rot-1.5.png")
         Dim scores = SessionText("採点結果.csv")
         Assert.Equal(" ,配点→, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1,", scores(0))
         Assert.Equal(" 1,'12345,○,○,○,×,○,○,○,×,○,○,,__t0_student1_id12345.jpg, 8", scores(1))
@@ -38,7 +22,7 @@ Public Class GradingTests
 
     <Fact>
     Public Sub LinkLabel15_PageThatIsNotASheet_GoesToErrorList_RunGoesOn()
-        Dim f = ReadKeyAndGrade("t0_student1_id12345.png", "not_a_sheet.png", "t0_student3_id31007.png")
+        Dim f = Ui.ReadKeyAndGrade("t0_student1_id12345.png", "not_a_sheet.png", "t0_student3_id31007.png")
         Assert.Contains(Path.Combine(Ui.Sheets, "not_a_sheet.png"), f.ListBox3.Items.Cast(Of String))
         Assert.Contains("not_a_sheet.png", String.Join("", SessionText("err_log.csv")))
         Assert.StartsWith(" 3,'31007,", SessionText("採点結果.csv")(2))

@@ -125,6 +125,22 @@ Module Ui
             End If
         Next
     End Sub
+    ' Reads the sample key, gives every key row 1 point in the points form (Form6) and grades the files.
+    ' Reads the sample key, gives every key row 1 point in the points form (Form6) and grades sheets.
+    Public Function ReadKeyAndGrade(ParamArray files() As String) As lanrero.Form1
+        Dim f = Start()
+        lanrero.My.MyProject.Forms.Form3.Button2.PerformClick()
+        ChooseFiles(f.dlgOpen, Path.Combine(Sheets, "t0_key_id00000.png"))
+        Reply(Of lanrero.Dialog3)(Sub(d) d.OK_Button.PerformClick())
+        ClickLink(f.LinkLabel1)
+        Pump(300)
+        lanrero.My.MyProject.Forms.Form6.Button4.PerformClick()
+        lanrero.My.MyProject.Forms.Form6.Button1.PerformClick()
+        ChooseFiles(f.dlgOpen, files.Select(Function(s) Path.Combine(Sheets, s)).ToArray())
+        ClickLink(f.LinkLabel15)
+        Pump(300)
+        Return f
+    End Function
 
     ' Calls a private member of a form by name.
     Public Function Invoke(target As Object, name As String, ParamArray args() As Object) As Object
