@@ -125,8 +125,8 @@ Module Ui
             End If
         Next
     End Sub
+
     ' Reads the sample key, gives every key row 1 point in the points form (Form6) and grades the files.
-    ' Reads the sample key, gives every key row 1 point in the points form (Form6) and grades sheets.
     Public Function ReadKeyAndGrade(ParamArray files() As String) As lanrero.Form1
         Dim f = Start()
         lanrero.My.MyProject.Forms.Form3.Button2.PerformClick()
