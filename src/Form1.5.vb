@@ -155,7 +155,10 @@ Partial Friend Class Form1
 		End If
 		kakunin = 4
 
-		Me.Enabled = False
+		' Every control but the stop button (Button10) is locked during the run.
+		For Each c As Control In Controls
+			c.Enabled = (c Is Button10)
+		Next
 		Dim jj_max As Integer
 		ProgressBar1.Maximum = groupe_count + 1
 		ProgressBar1.Minimum = 0
@@ -935,6 +938,9 @@ saiten_end:
 		MsgBox(msg_end, MsgBoxStyle.OkOnly, "採点終了")
 		Me.Text = tit
 		disp_seikai_set(False)
+		For Each c As Control In Controls
+			c.Enabled = True
+		Next
 		Me.Enabled = True
 		pp.Dispose()
 		myFont2.Dispose()

@@ -28,4 +28,19 @@ Public Class GradingTests
         Assert.StartsWith(" 3,'31007,", SessionText("採点結果.csv")(2))
         Assert.True(f.LinkLabel8.Visible)
     End Sub
+
+    <Fact>
+    Public Sub Button10_StopsRunAfterCurrentSheet()
+        Dim stopper As New Timer With {.Interval = 50}
+        AddHandler stopper.Tick, Sub()
+                                     For Each f1 In Application.OpenForms.OfType(Of lanrero.Form1)().Where(Function(x) x.Button10.Visible)
+                                         f1.Button10.PerformClick()
+                                         stopper.Stop()
+                                     Next
+                                 End Sub
+        stopper.Start()
+        Ui.ReadKeyAndGrade("t0_student1_id12345.png", "t0_student2_id20481.png", "t0_student3_id31007.png")
+        Assert.Contains("採点を中止しますか？", Ui.Messages)
+        Assert.Equal(2, SessionText("採点結果.csv").Length)
+    End Sub
 End Class
