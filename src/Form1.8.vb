@@ -70,7 +70,7 @@ Partial Class Form1
         ' GetProcessesByName also returns this process, so an upper bound above 0 means another
         ' copy with the same process name is running. End stops startup before any folder or file
         ' is touched.
-        If UBound(System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName)) > 0 Then
+        If UBound(System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName)) > 0 Or running_copies() > 1 Then
             MsgBox("このプログラムの二重起動はできません。", MsgBoxStyle.OkOnly, "Evvonix Ver4.7 二重起動")
             End
         End If

@@ -742,6 +742,19 @@ fin:
     ''' True shows the image panel and progress bar and hides the setup controls; False does the
     ''' reverse.
     ''' </summary>
+    ' Under Mono every other running program is named after the runtime (mono-sgen), so the
+    ' double-start check in Form1_Shown also counts the command lines in /proc that run this file.
+    Private Function running_copies() As Integer
+        Dim n As Integer = 0
+        For Each p As Process In Process.GetProcesses()
+            Try
+                If File.ReadAllText("/proc/" & p.Id & "/cmdline").Split(Chr(0)).Any(Function(a) Path.GetFileName(a) = Path.GetFileName(Application.ExecutablePath)) Then n = n + 1
+            Catch
+            End Try
+        Next
+        Return n
+    End Function
+
     Private Sub disp_seikai_set(___flg As Boolean)
         Panel1.Visible = ___flg
         PictureBox5.Visible = Not (___flg)
