@@ -743,12 +743,15 @@ fin:
     ''' reverse.
     ''' </summary>
     ' Under Mono every other running program is named after the runtime (mono-sgen), so the
-    ' double-start check in Form1_Shown also counts the command lines in /proc that run this file.
+    ' double-start check in Form1_Shown also counts the command lines in /proc in which the same
+    ' runtime runs this file.
     Private Function running_copies() As Integer
         Dim n As Integer = 0
+        Dim a() As String
         For Each p As Process In Process.GetProcesses()
             Try
-                If File.ReadAllText("/proc/" & p.Id & "/cmdline").Split(Chr(0)).Any(Function(a) Path.GetFileName(a) = Path.GetFileName(Application.ExecutablePath)) Then n = n + 1
+                a = File.ReadAllText("/proc/" & p.Id & "/cmdline").Split(Chr(0))
+                If a(0) = File.ReadAllText("/proc/self/cmdline").Split(Chr(0))(0) And a.Any(Function(x) Path.GetFileName(x) = Path.GetFileName(Application.ExecutablePath)) Then n = n + 1
             Catch
             End Try
         Next
