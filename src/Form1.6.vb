@@ -717,6 +717,7 @@ L1:
         gazou_file_count = 0
         Form2.ListBox1.Items.Clear()
         MsgBox("指定されたファイルはすべて表示できません。", , "エラー")
+        Me.Enabled = True
         Resume L3
 
 L3:

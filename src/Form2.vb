@@ -233,6 +233,9 @@ Public Class Form2
             On Error GoTo L0
             If ListBox1.GetSelected(i) = True Then
                 PictureBox1.Image = Image.FromFile(ListBox1.Items(i))
+                ' Under Mono a JPEG without a density (every JPEG it writes, as the graded images)
+                ' reads as 0 dpi, where Windows reads 96, and scale_cng would divide by it.
+                If PictureBox1.Image.HorizontalResolution = 0 Then CType(PictureBox1.Image, Bitmap).SetResolution(96, 96)
                 Me.Text = ListBox1.Items(i)
                 scale_cng(yoshi) '拡大/縮小を実行' 
                 ' The margin becomes the amount by which the hard margin falls short of the
