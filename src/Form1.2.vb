@@ -361,11 +361,11 @@ Partial Friend Class Form1
 		FileClose()
 
 crs_end:
-		Dim bmpfn As String() = {"\mksheet00.jpg", "\mksheet01.jpg", "\mksheet02.jpg", "\mksheet03.jpg"}
+		Dim bmpfn As String() = {"mksheet00.jpg", "mksheet01.jpg", "mksheet02.jpg", "mksheet03.jpg"}
 		c1 = Me.ComboBox2.SelectedIndex
 
-		pctSource.Image = CreateImage(Application.StartupPath & bmpfn(c1))
-		seikai_blank_filenam = Application.StartupPath & bmpfn(c1)
+		pctSource.Image = CreateImage(IO.Path.Combine(Application.StartupPath, bmpfn(c1)))
+		seikai_blank_filenam = IO.Path.Combine(Application.StartupPath, bmpfn(c1))
 
 		index_to_bmp()
 
