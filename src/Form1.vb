@@ -717,7 +717,7 @@ fin:
         Form6.pctSource00.Height = pctSource.Height
         Form6.pctSource00.Width = pctSource.Width
         Call SetWindowPos(Me.Handle.ToInt32, -2, 0, 0, 0, 0, 67)
-        Form6.Label14.Text = CStr(groupe_count)
+        Form6.Label14.Text = "0"
         Form6.pctSource00.Image = pctSource.Image
         Form6.Show()
         System.Windows.Forms.Application.DoEvents()
