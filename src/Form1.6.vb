@@ -847,8 +847,10 @@ L3:
 
             If dr = vbNo Then
                 ' Setting the index back raises this handler again with matching indices, so that
-                ' run reapplies the sizes without asking.
+                ' run reapplies the sizes without asking. The other combos already hold that index,
+                ' so no handler clears the flag that run sets; it is cleared here.
                 ComboBox1.SelectedIndex = paper_size_index
+                cmbo_path = False
                 GoTo LB0
 
             End If
@@ -867,9 +869,9 @@ L3:
 
         cmbo_path = True
         ComboBox2.SelectedIndex = ComboBox1.SelectedIndex
-        ' Set again after the ComboBox2 change, so the flag is True when this handler ends and the
-        ' next change event of ComboBox1 is skipped.
+        ' Set again for the Form3.ComboBox3 change, whose handler clears it.
         cmbo_path = True
+        Form3.ComboBox3.SelectedIndex = ComboBox1.SelectedIndex
 LB0:
         hyou_yoko_su = Val(TextBox9.Text)
         hyou_tate_su = Val(TextBox8.Text)

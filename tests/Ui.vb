@@ -12,12 +12,15 @@ Module Ui
     Public ReadOnly Sheets As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "shared", "sheets"))
     Public ReadOnly ProgramDir As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "src", "bin", "Debug", "net48"))
 
-    ' A fresh settings folder and fresh default instances for each test.
-    Public Function Start(Optional answerLicence As Boolean = True) As lanrero.Form1
+    ' A fresh settings folder and fresh default instances for each test; sameSettings keeps the
+    ' settings folder of the last start, as a restart of the program would.
+    Public Function Start(Optional answerLicence As Boolean = True, Optional sameSettings As Boolean = False) As lanrero.Form1
         Reset()
-        Dim home = Path.Combine(Path.GetTempPath(), "lanrero-test-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(home)
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", home)
+        If Not sameSettings Then
+            Dim home = Path.Combine(Path.GetTempPath(), "lanrero-test-" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(home)
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", home)
+        End If
         Directory.SetCurrentDirectory(ProgramDir)
         Messages.Clear()
         MsgAnswers.Clear()
@@ -105,6 +108,9 @@ Module Ui
                 Else
                     f.DialogResult = DialogResult.OK
                 End If
+                ' Mono keeps an answered message box among its owner's owned forms; finalized at
+                ' unload it would lay out a dead owner and crash the runner.
+                f.Owner = Nothing
             ElseIf f.Modal AndAlso f.Visible AndAlso replies.Count > 0 Then
                 If replies.Peek()(f) Then replies.Dequeue()
             End If
