@@ -771,6 +771,10 @@ L3:
 
         Me.WindowState = FormWindowState.Minimized
 
+        ' Under Mono the grids cannot keep AutoSizeColumnsMode AllCells while saiten_2 adds
+        ' columns, so their columns are fitted to the cells here, each time they are shown.
+        Form5.DataGridView1.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
+        Form5.DataGridView2.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
         Form5.Activate()
         Form5.Show()
         LinkLabel18.LinkColor = LinkLabel18.VisitedLinkColor

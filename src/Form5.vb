@@ -356,7 +356,11 @@ Public Class Form5
             Exit Sub
         End If
         If DataGridView1.Visible = True Then
-            selectCNT = DataGridView1.GetCellCount(DataGridViewElementStates.Selected)
+            ' SelectedCells, not GetCellCount: under Mono GetCellCount leaves out the cells of rows
+            ' selected by their header. Mono's SelectedCells also lists the cells that Rows.Add makes
+            ' past the last column for the unused slots of saiten_2's arrays, hence the ColumnCount
+            ' bound on ixmax below.
+            selectCNT = DataGridView1.SelectedCells.Count
             If selectCNT > 0 Then
                 ' These start values are larger than any index, so the first selected cell sets
                 ' the minimum.
@@ -376,7 +380,7 @@ Public Class Form5
                         If iymax < len Then iymax = len
                         len = DataGridView1.SelectedCells(i).ColumnIndex
                         If ixmin > len Then ixmin = len
-                        If ixmax < len Then ixmax = len
+                        If ixmax < len And len < DataGridView1.ColumnCount Then ixmax = len
                     Next
                 End If
                 My.Computer.Clipboard.Clear()
@@ -394,7 +398,7 @@ Public Class Form5
 
             End If
         Else
-            selectCNT = DataGridView2.GetCellCount(DataGridViewElementStates.Selected)
+            selectCNT = DataGridView2.SelectedCells.Count
             If selectCNT > 0 Then
                 iymin = 100000
                 iymax = 0
@@ -412,7 +416,7 @@ Public Class Form5
                         If iymax < len Then iymax = len
                         len = DataGridView2.SelectedCells(i).ColumnIndex
                         If ixmin > len Then ixmin = len
-                        If ixmax < len Then ixmax = len
+                        If ixmax < len And len < DataGridView2.ColumnCount Then ixmax = len
                     Next
                 End If
                 My.Computer.Clipboard.Clear()

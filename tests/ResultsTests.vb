@@ -1,0 +1,51 @@
+Imports System.IO
+
+' The results window (Form5) after grading three sheets, opened with LinkLabel18.
+Public Class ResultsTests
+    Private Function GradeAndShowResults() As lanrero.Form5
+        Dim f = Ui.ReadKeyAndGrade("t0_student1_id12345.png", "t0_student2_id20481.png", "t0_student3_id31007.png")
+        Ui.ClickLink(f.LinkLabel18)
+        Return lanrero.My.MyProject.Forms.Form5
+    End Function
+
+    <Fact>
+    Public Sub LinkLabel2_SavesShownGridAsCsv()
+        Dim f5 = GradeAndShowResults()
+        Dim scores = Path.Combine(Ui.ConfigDir, "scores.csv")
+        Ui.ChooseFiles(f5.SaveFileDialog1, scores)
+        Ui.ClickLink(f5.LinkLabel2)
+        Dim lines = File.ReadAllLines(scores)
+        Assert.Equal(5, lines.Length)
+        Assert.Equal("""1"",""'12345"",""○"",""○"",""○"",""×"",""○"",""○"",""○"",""×"",""○"",""○"","""",""__t0_student1_id12345.jpg"","" 8"",", lines(1))
+
+        f5.RadioButton2.Checked = True
+        Dim marks = Path.Combine(Ui.ConfigDir, "marks.csv")
+        Ui.ChooseFiles(f5.SaveFileDialog1, marks)
+        Ui.ClickLink(f5.LinkLabel2)
+        Assert.Equal("2,'20481,3,1･2,4,1,6,9,2,6,5,A,,__t0_student2_id20481.jpg,,", File.ReadAllLines(marks)(2))
+    End Sub
+
+    ' A click on row 0 of the marks grid opens Panel2; Button7 moves each mark of the chosen
+    ' column to the character at the same place in the new string.
+    <Fact>
+    Public Sub Button7_RelabelsMarksByPosition_RefusesDotInTypedText()
+        Dim f5 = GradeAndShowResults()
+        f5.RadioButton2.Checked = True
+        Dim g = f5.DataGridView2
+        g.ClearSelection()
+        g.Item(3, 0).Selected = True
+        Ui.Invoke(g, "OnCellMouseUp", New DataGridViewCellMouseEventArgs(3, 0, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        Assert.True(f5.Panel2.Visible)
+        f5.ComboBox1.SelectedIndex = 5
+        f5.Button7.PerformClick()
+        Assert.Equal({"ABCDEFGHIJ", "A", "A･B", "A"}, Enumerable.Range(0, 4).Select(Function(r) CStr(g.Item(3, r).Value)))
+
+        g.Item(4, 0).Selected = True
+        Ui.Invoke(g, "OnCellMouseUp", New DataGridViewCellMouseEventArgs(4, 0, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        f5.TextBox1.Text = "A･B"
+        Ui.Invoke(f5.TextBox1, "OnClick", EventArgs.Empty)
+        f5.Button7.PerformClick()
+        Assert.Equal("マーク文字に'･'は使用しないでください。", Ui.Messages.Last())
+        Assert.Equal("123456789A", g.Item(4, 0).Value)
+    End Sub
+End Class
