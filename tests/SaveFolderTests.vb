@@ -6,7 +6,7 @@ Public Class SaveFolderTests
     Public Sub Form3_NewRoot_SetsSessionFolder_HidesAndEnablesForm1()
         Dim f = Ui.Start()
         Dim f3 = lanrero.My.MyProject.Forms.Form3
-        Dim root = Path.Combine(Path.GetTempPath(), "lanrero-root-" & Guid.NewGuid().ToString("N"))
+        Dim root = Path.Combine(Ui.TestRoot, "lanrero-root-" & Guid.NewGuid().ToString("N"))
         f3.TextBox2.Text = root
         f3.TextBox2.Modified = True ' as typing sets it
         f3.CheckBox2.Checked = True

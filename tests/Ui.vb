@@ -10,6 +10,9 @@ Module Ui
     Private WithEvents ticker As Timer
 
     Public ReadOnly Sheets As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "shared", "sheets"))
+    ' The tests' settings folders, emptied once a run: under Mono the program's files lie flat in it,
+    ' and a file dialog that opens on a folder of thousands of entries can hang.
+    Public ReadOnly TestRoot As String = NewTestRoot()
     Public ReadOnly ProgramDir As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "src", "bin", "Debug", "net48"))
 
     ' A fresh settings folder and fresh default instances for each test; sameSettings keeps the
@@ -17,7 +20,7 @@ Module Ui
     Public Function Start(Optional answerLicence As Boolean = True, Optional sameSettings As Boolean = False) As lanrero.Form1
         Reset()
         If Not sameSettings Then
-            Dim home = Path.Combine(Path.GetTempPath(), "lanrero-test-" & Guid.NewGuid().ToString("N"))
+            Dim home = Path.Combine(TestRoot, "lanrero-test-" & Guid.NewGuid().ToString("N"))
             Directory.CreateDirectory(home)
             Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", home)
         End If
@@ -37,6 +40,13 @@ Module Ui
             Return Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
         End Get
     End Property
+
+    Private Function NewTestRoot() As String
+        Dim root = Path.Combine(Path.GetTempPath(), "lanrero-tests")
+        If Directory.Exists(root) Then Directory.Delete(root, True)
+        Directory.CreateDirectory(root)
+        Return root
+    End Function
 
     ' Queues an action for the next modal form of type T.
     Public Sub Reply(Of T As Form)(act As Action(Of T))
