@@ -45,6 +45,9 @@ Module Ui
         Dim root = Path.Combine(Path.GetTempPath(), "lanrero-tests")
         If Directory.Exists(root) Then Directory.Delete(root, True)
         Directory.CreateDirectory(root)
+        ' Mono's file dialog opens in the last folder used, and where that is gone, in the desktop
+        ' folder; where that is missing too, it stops on a message box of its own.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
         Return root
     End Function
 
