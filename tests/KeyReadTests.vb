@@ -1,19 +1,9 @@
 Imports System.IO
 
 Public Class KeyReadTests
-    Private Function ReadKey(file As String, Optional retry As Boolean = False) As lanrero.Form1
-        Dim f = Ui.Start()
-        lanrero.My.MyProject.Forms.Form3.Button2.PerformClick()
-        Ui.ChooseFiles(f.dlgOpen, file)
-        Ui.Reply(Of lanrero.Dialog3)(Sub(d) CType(If(retry, d.Retry_Button, d.Cancel_Button), Button).PerformClick())
-        Ui.ClickLink(f.LinkLabel1)
-        Ui.Pump(300)
-        Return f
-    End Function
-
     <Fact>
     Public Sub LinkLabel1_ReadsKeyRowsIntoListBox1_AndSavesImages()
-        Dim f = ReadKey(Path.Combine(Ui.Sheets, "t0_key_id00000.png"))
+        Dim f = Ui.ReadKey(Path.Combine(Ui.Sheets, "t0_key_id00000.png"), Function(d) d.Cancel_Button)
         Assert.Equal(150, f.ListBox1.Items.Count)
         Assert.Equal("0010000000", f.ListBox1.Items(0))
         Assert.Equal("0000000010", f.ListBox1.Items(5))
@@ -24,7 +14,7 @@ Public Class KeyReadTests
     ' A TIF goes through the page helper (work002.exe); for a key only its first page is read.
     <Fact>
     Public Sub LinkLabel1_ReadsKeyFromFirstPageOfTif()
-        Dim f = ReadKey(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data", "key_then_sheet.tif"))
+        Dim f = Ui.ReadKey(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data", "key_then_sheet.tif"), Function(d) d.Cancel_Button)
         Assert.Equal(150, f.ListBox1.Items.Count)
         Assert.Equal("0010000000", f.ListBox1.Items(0))
         Assert.Equal("1000000000", f.ListBox1.Items(3))
@@ -33,7 +23,7 @@ Public Class KeyReadTests
     ' 設定 (Retry) opens the read settings; Button1 then reads the same image again.
     <Fact>
     Public Sub Dialog3Retry_ShowsReadSettings_Button1ReadsAgain()
-        Dim f = ReadKey(Path.Combine(Ui.Sheets, "t0_key_id00000.png"), retry:=True)
+        Dim f = Ui.ReadKey(Path.Combine(Ui.Sheets, "t0_key_id00000.png"), Function(d) d.Retry_Button)
         Assert.True(f.TabControl1.Visible)
         Assert.Equal(0, f.TabControl1.SelectedIndex)
         f.TextBox1.Text = "2"

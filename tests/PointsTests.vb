@@ -26,12 +26,8 @@ Public Class PointsTests
     ' together 3 points, row 3 2 points, rows 4-5 2 points each in either order; cancels a drag
     ' over rows 6-7, deletes rows 9-10 from the key (削除), then presses 配点終了.
     Private Shared Function ReadKeyAndSetPoints() As lanrero.Form1
-        Dim f = Ui.Start()
-        lanrero.My.MyProject.Forms.Form3.Button2.PerformClick()
-        Ui.ChooseFiles(f.dlgOpen, Path.Combine(Ui.Sheets, "t0_key_id00000.png"))
-        Ui.Reply(Of lanrero.Dialog3)(Sub(d) d.OK_Button.PerformClick())
-        Ui.ClickLink(f.LinkLabel1)
-        Ui.Pump(1000)
+        Dim f = Ui.ReadKey(Path.Combine(Ui.Sheets, "t0_key_id00000.png"), Function(d) d.OK_Button)
+        Ui.Pump(700)
         Dim f6 = lanrero.My.MyProject.Forms.Form6
         Drag(f6, 1, 2, Sub(d)
                            d.TextBox1.Text = "3"

@@ -145,14 +145,21 @@ Module Ui
         Next
     End Sub
 
-    ' Reads the sample key, gives every key row 1 point in the points form (Form6) and grades the files.
-    Public Function ReadKeyAndGrade(ParamArray files() As String) As lanrero.Form1
+    ' Starts, closes Form3 as a user does, reads a key image with LinkLabel1 and answers Dialog3
+    ' with the button that pick chooses.
+    Public Function ReadKey(file As String, pick As Func(Of lanrero.Dialog3, Button)) As lanrero.Form1
         Dim f = Start()
         lanrero.My.MyProject.Forms.Form3.Button2.PerformClick()
-        ChooseFiles(f.dlgOpen, Path.Combine(Sheets, "t0_key_id00000.png"))
-        Reply(Of lanrero.Dialog3)(Sub(d) d.OK_Button.PerformClick())
+        ChooseFiles(f.dlgOpen, file)
+        Reply(Of lanrero.Dialog3)(Sub(d) pick(d).PerformClick())
         ClickLink(f.LinkLabel1)
         Pump(300)
+        Return f
+    End Function
+
+    ' Reads the sample key, gives every key row 1 point in the points form (Form6) and grades the files.
+    Public Function ReadKeyAndGrade(ParamArray files() As String) As lanrero.Form1
+        Dim f = ReadKey(Path.Combine(Sheets, "t0_key_id00000.png"), Function(d) d.OK_Button)
         lanrero.My.MyProject.Forms.Form6.Button4.PerformClick()
         lanrero.My.MyProject.Forms.Form6.Button1.PerformClick()
         ChooseFiles(f.dlgOpen, files.Select(Function(s) Path.Combine(Sheets, s)).ToArray())
