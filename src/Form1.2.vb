@@ -181,12 +181,16 @@ Partial Friend Class Form1
 		Me.dlgOpen.Title = "保存済みの配点データ(拡張子「mrkn」)を指定してください。"
 		res = Me.dlgOpen.ShowDialog()
 		If (res = System.Windows.Forms.DialogResult.Cancel) Then
+			Me.dlgOpen.FileName = fnam_org
+			Me.dlgOpen.Filter = flt_org
+			Me.dlgOpen.InitialDirectory = dir_org
 			Return False
 		End If
 		fname = Me.dlgOpen.FileName
 
 		FileClose(1)
 		FileOpen(1, fname, OpenMode.Input)
+		On Error GoTo read_err
 
 
 		Dim s1 As String = ""
@@ -361,6 +365,7 @@ Partial Friend Class Form1
 		FileClose()
 
 crs_end:
+		On Error GoTo 0
 		Dim bmpfn As String() = {"mksheet00.jpg", "mksheet01.jpg", "mksheet02.jpg", "mksheet03.jpg"}
 		c1 = Me.ComboBox2.SelectedIndex
 
@@ -390,15 +395,20 @@ read_err:
 		FileClose(1)
 		MsgBox("ファイルが読めませんでした")
 		On Error GoTo 0
+		Me.dlgOpen.FileName = fnam_org
+		Me.dlgOpen.Filter = flt_org
+		Me.dlgOpen.InitialDirectory = dir_org
+		ret = False
 
 		Return ret
 
 
 	End Function
 	Public Shared Function CreateImage(ByVal filename As String) As Image
-		' The file is opened read-only and the stream is closed once the image is created.
+		' The file is opened read-only and the stream is closed once the image is copied, as an image
+		' needs its stream for as long as it is used.
 		Dim fs As New IO.FileStream(filename, IO.FileMode.Open, IO.FileAccess.Read)
-		Dim bmp As Image = Image.FromStream(fs)
+		Dim bmp As Image = New Bitmap(Image.FromStream(fs))
 		fs.Close()
 		Return bmp
 	End Function
@@ -910,6 +920,8 @@ read_err:
 		pctSource.Refresh()
 
 		g.Dispose()
+		fnt_maiti.Dispose()
+		fnt.Dispose()
 	End Sub
 
 

@@ -89,6 +89,7 @@ Partial Class Form1
         If get_corner() = -1 Then
             err_log_flg = True
             sa = 5 '四隅のコーナーマークは存在しない
+            GoTo 5610
         End If
         Dim dx, dy As Double
         dx = (corner_x(4) - corner_x(1)) / 100 '四隅内の左上のコーナーマークの中の一番右上のドットを走査したい
@@ -186,6 +187,7 @@ Partial Class Form1
         If get_corner() = -1 Then
             err_log_flg = True
             sa = 5 '四隅のコーナーマークは存在しない
+            GoTo 5610
         End If
         dy = (corner_y(2) - corner_y(1)) / 74
         ' About ten mark widths when the sheet carries 74 marks, e.g. 200 px for a 1480 px span.
@@ -288,10 +290,10 @@ Partial Class Form1
 
         Dim retry_flg As Boolean
         retry_flg = False
-        sa = 0
-        ' A failed angle read sets sa to 5 so the check below ends the read at once. Otherwise sa
-        ' counts passes: each pass with seichi_flg false turns the image 270 degrees, and the
-        ' sixth such pass ends the read with the message.
+        If sa <> 5 Then sa = 0
+        ' A failed corner search above or a failed angle read sets sa to 5 so the check below ends
+        ' the read at once. Otherwise sa counts passes: each pass with seichi_flg false turns the
+        ' image 270 degrees, and the sixth such pass ends the read with the message.
         Do While retry_flg = False
             If get_angle_new(True) < 0 Then
                 err_log_flg = True
@@ -351,7 +353,7 @@ Partial Class Form1
 
         ' The text is converted to a number for the division, so non-numeric text raises an
         ' exception before Val runs. The text "100" gives 34.3 and is clamped to 33.
-        wbmp_size = Val(TextBox7.Text / 3) + 1 '描画倍率
+        wbmp_size = Val(TextBox7.Text) / 3 + 1 '描画倍率
         If wbmp_size < 1 Then
             wbmp_size = 1
             TextBox7.Text = "1"
@@ -460,6 +462,8 @@ Partial Class Form1
         ux_hiritsu = 0.9 'ux,uxに掛ける係数
         vx_hiritsu = 1 - ux_hiritsu
         If get_angle_flg = False Then
+            pen.Dispose()
+            g.Dispose()
             Exit Sub
         End If
         '数定値はまだ得られていない
@@ -571,8 +575,8 @@ Partial Class Form1
                 bb(1) = xx
                 ux = 1
                 uy = a
-                ux = 1 / Sqrt(ux * ux + uy * uy)
-                uy = uy / Sqrt(ux * ux + uy * uy)
+                ux = 1 / Sqrt(a * a + 1)
+                uy = a / Sqrt(a * a + 1)
 
             Case 2 '上
                 For i = 0 To 99
@@ -720,7 +724,7 @@ Partial Class Form1
         End If
         ' The text "10" gives 4.3 and "100" gives 34.3, so both write-backs stay clamped on the
         ' next call. The result is the number of sample steps per axis, 10 to 30.
-        wbmp_size = Val(TextBox7.Text / 3) + 1 '描画倍率
+        wbmp_size = Val(TextBox7.Text) / 3 + 1 '描画倍率
         If wbmp_size < 10 Then
             wbmp_size = 10
             TextBox7.Text = "10"
@@ -871,6 +875,7 @@ Partial Class Form1
             Dim bmp2 As New Bitmap(pic.Width, pic.Height, PixelFormat.Format24bppRgb)
             g3 = Graphics.FromImage(bmp2)
             g3.DrawImage(pic, destRect1)
+            g3.Dispose()
             pctSource.Image = bmp2
             pctSource.Refresh()
         Else

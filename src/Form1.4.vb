@@ -592,6 +592,9 @@ serr:
 
             g.DrawLine(Pens.Black, hk0 + 2, hk, hk0 + 2, hkgaka)
         Next
+        mojifont.Dispose()
+        mojifont_S.Dispose()
+        renp.Dispose()
     End Sub
 
 
@@ -882,6 +885,7 @@ kakunin:
                 g = Graphics.FromImage(bit_s)
                 R = New System.Drawing.RectangleF(0, 0, ys * bmp_s.Width, ys * bmp_s.Height)
                 g.DrawImage(bmp_s, R)
+                g.Dispose()
                 pctSource.Image = bit_s
                 bmp_s.Dispose()
             End If

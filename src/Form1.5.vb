@@ -79,7 +79,7 @@ Partial Friend Class Form1
 		' prefix, giving 採点結果.csv, then N_採点結果.csv, and so on, so earlier results are never
 		' appended to.
 		Do
-			If Strings.Right(RTrim(LTrim(Form3.TextBox2.Text)), 1) = "\" Then
+			If Strings.Right(RTrim(LTrim(Form3.Label1.Text)), 1) = "\" Then
 				file_name_org_2 = Form3.Label1.Text & file_name_org
 			Else
 				file_name_org_2 = Form3.Label1.Text & "\" & file_name_org
@@ -181,7 +181,7 @@ Partial Friend Class Form1
 
 		' Setting the window topmost and then not topmost brings it to the front without keeping
 		' it above other windows.
-		SetWindowPos(Me.Handle.ToInt32, HWND_TOPMOST, 0, 0, 0, 0, SWP_NOSIZE)
+		SetWindowPos(Me.Handle.ToInt32, HWND_TOPMOST, 0, 0, 0, 0, SWP_NOMOVE Or SWP_NOSIZE)
 		SetWindowPos(Me.Handle.ToInt32, HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOMOVE Or SWP_NOSIZE Or SWP_SHOWWINDOW)
 
 		For jj = 0 To jj_max - 1
@@ -817,7 +817,7 @@ Partial Friend Class Form1
 
 				If groupe_cng = True Then
 
-					If k < groupe_count + 3 Then
+					If k < groupe_count + 5 Then
 						Form5.DataGridView1.ColumnCount = groupe_count + 5
 						Form5.DataGridView2.ColumnCount = groupe_count + 5
 					End If
@@ -855,8 +855,8 @@ Partial Friend Class Form1
 						y(i_ + 1) = kmk
 					Next
 
-					y(groupe_count + 1) = ""
-					y(groupe_count + 2) = ""
+					y(groupe_count + 3) = ""
+					y(groupe_count + 4) = ""
 
 					Form5.DataGridView1.Rows.Add(y)
 					Form5.DataGridView2.Rows.Add(y)

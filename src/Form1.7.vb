@@ -467,7 +467,7 @@ error_ret:
         bunsi = x2 - corner_x(2)
         cell_yakotai_flg = 0
 
-        y2 = bunsi * uuy(2) / dy + corner_y(2) + 1
+        y2 = bunsi * uuy(2) / dx + corner_y(2) + 1
         For bunbo = 1 To dy
             y = y2 + (bunbo * vvy(2)) / dy
             ttt = bmp.GetPixel(x2, y)
@@ -493,7 +493,7 @@ Loop1:
             bunsi = x2 - corner_x(2)
             cell_yakotai_flg = 0
 
-            y2 = bunsi * uuy(2) / dy + corner_y(2) + 1
+            y2 = bunsi * uuy(2) / dx + corner_y(2) + 1
             For bunbo = 1 To dy
                 y = y2 + (bunbo * vvy(2)) / dy
                 ttt = bmp.GetPixel(x2, y)
@@ -518,7 +518,7 @@ Loop2:
             bunsi = x2 - corner_x(2)
             cell_yakotai_flg = 0
 
-            y2 = bunsi * uuy(2) / dy + corner_y(2) + 1
+            y2 = bunsi * uuy(2) / dx + corner_y(2) + 1
             For bunbo = 1 To dy
 
                 y = y2 + (bunbo * vvy(2)) / dy
@@ -728,7 +728,10 @@ HAND:
             msgtext = msgtext & "[はい]をクリックすると、これまでのすべての情報は破棄されます。よろしいですか？"
             as_v = MsgBox(msgtext, vbYesNo)
             If as_v = vbNo Then
+                ' Setting the index back runs this handler again, which leaves the flag set for
+                ' combos that already hold that index; it is cleared here.
                 ComboBox2.SelectedIndex = paper_size_index
+                cmbo_path = False
                 GoTo Exit_Sub
             End If
 

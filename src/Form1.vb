@@ -197,6 +197,7 @@ Partial Friend Class Form1
         ' 指定されたパス(フォルダ/ディレクトリ)下に在るすべてのフォルダへのパスを取得する
         Dim subTreeEntries() As String = Directory.GetDirectories(targetPath, "*.*", SearchOption.AllDirectories)
         ' The paths are kept in ListBox4 and read back by index.
+        ListBox4.Items.Clear()
         ListBox4.Items.AddRange(subTreeEntries)
         mymax = ListBox4.Items.Count
         If mymax = 0 Then Exit Sub
@@ -554,8 +555,8 @@ fin:
             Me.Height = Val(buf2)
             Me.Width = xx
         End If
-        start_form_width = Me.Height
-        start_form_height = Me.Width
+        start_form_width = Me.Width
+        start_form_height = Me.Height
 
         GoTo fin
 ' A missing or unreadable file is rewritten from the current control values, and no values are

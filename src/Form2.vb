@@ -66,11 +66,13 @@ Public Class Form2
             If paper_size = "B5" Or paper_size = "b5" Or paper_size = "A4" Or paper_size = "a4" Then
                 in_w = PictureBox1.Image.Width
                 in_h = PictureBox1.Image.Height
-                If in_h > in_w Then
+                ' A portrait print wants the long side vertical, so a wide image is turned a quarter;
+                ' in_w then holds the long side, which is scaled as in the landscape branch.
+                If in_h < in_w Then
                     PictureBox1.Image.RotateFlip(RotateFlipType.Rotate90FlipNone)
-                    in_h = PictureBox1.Image.Width
-                    in_w = PictureBox1.Image.Height
                 End If
+                in_h = PictureBox1.Image.Width
+                in_w = PictureBox1.Image.Height
                 If flg = False Then
                     PictureBox1.Invalidate()
                 End If
@@ -115,6 +117,7 @@ Public Class Form2
         g = Graphics.FromImage(resizedImg)
         g.InterpolationMode = Quality
         g.DrawImage(Source, resized)
+        g.Dispose()
         Return resizedImg
     End Function
 
@@ -589,7 +592,7 @@ L2:
         If RadioButton3.Checked Then
             PrintDocument1.DefaultPageSettings.Landscape = True '横方向'
         Else
-            PrintDocument1.DefaultPageSettings.Landscape = Not (PrintDocument1.DefaultPageSettings.Landscape)
+            PrintDocument1.DefaultPageSettings.Landscape = False '縦方向'
         End If
     End Sub
 

@@ -157,8 +157,9 @@ Public Class Form5
             For i As Integer = 0 To 9
                 Dim mc As String
                 mc = cmbo_text(i)
-                ' max stays 0 when no row-0 cell is selected, which gives empty entries.
-                ComboBox1.Items.Add(mc.Substring(0, max))
+                ' max stays 0 when no row-0 cell is selected, which gives empty entries. Entries 8
+                ' and 9 are 19 characters, and are kept whole when max is 20.
+                ComboBox1.Items.Add(Strings.Left(mc, max))
             Next
             Panel2.Show()
 
@@ -249,8 +250,8 @@ Public Class Form5
                             kg = RTrim(LTrim(kg))
                             ' Each mark in a cell moves by position: old header "0123456789", new
                             ' "ABCDEFGHIJ" and cell "3･7" give "D･H". Parts not found in the old
-                            ' header are dropped.
-                            If tmp.Contains(kg) Then
+                            ' header, and empty parts, are dropped.
+                            If kg <> "" And tmp.Contains(kg) Then
                                 tm = tm + tx.Substring(tmp.IndexOf(kg), 1) + "･"
                             Else
 

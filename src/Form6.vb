@@ -894,10 +894,14 @@ Public Class Form6
             nn = Int(10.2 * by / moji.Height + 0.5)
             moji.Dispose()
             moji = New Font("ＭＳ ゴシック", nn, FontStyle.Bold)
+            .Dispose()
         End With
         pctSource00.Image = bmp
         flg = False
         Myp.Dispose()
+        pen_rivs.Dispose()
+        pen_my.Dispose()
+        moji.Dispose()
 
     End Sub
     '   マウスアップの検出
@@ -932,6 +936,8 @@ Public Class Form6
             start_cell = get_no_of_cell(e.X, e.Y)   ' 座標から行列番号を取得します
             end_cell = start_cell
             groupe_handle2 = get_g_no(start_cell)
+            ' A drag upwards ends on the earlier group, so the two are swapped to keep handle1 first.
+            If groupe_handle2 > 0 And groupe_handle2 < groupe_handle1 Then ll = groupe_handle1 : groupe_handle1 = groupe_handle2 : groupe_handle2 = ll
             ncell = l_groupe(groupe_handle1, 1)
             nend = l_groupe(groupe_handle2, 2)
             For nfirst = ncell To nend     '　アンドゥー指示
@@ -943,8 +949,8 @@ Public Class Form6
                     If n + (n * Int((l_groupe(groupe_handle1, 1) - 1) / n)) <> _
                         n + (n * Int((l_groupe(groupe_handle2, 2) - 1) / n)) Then
                         k0 = n + n * Int((nfirst - 1) / n)
-                        For ll = nfirst To ll
-                            str_array = Form1.ListBox1.Items(nfirst - 1)      '　アンドゥー指示
+                        For ll = nfirst To k0
+                            str_array = Form1.ListBox1.Items(ll - 1)      '　アンドゥー指示
                             If Val(str_array) > 0 Then
                                 msgbox_buff = MsgBox("配点箇所から除外(消去)されています。" + vbCrLf + "設定を元に戻し、配点できるようにしますか?　戻すなら「はい」をクリックしてください。", vbYesNo)
                                 If msgbox_buff = 6 Then
@@ -1036,7 +1042,7 @@ Public Class Form6
                 ' -7777 first overwrites the ListBox1 rows of the range with "0000000000". Those
                 ' rows then count as having no mark, and the range is then split as with -999.
                 If res = -7777 Then
-                    For nfirst = l_groupe(groupe_handle1, 1) To l_groupe(groupe_handle2, 1)
+                    For nfirst = l_groupe(groupe_handle1, 1) To l_groupe(groupe_handle2, 2)
                         Form1.ListBox1.Items.Item(nfirst - 1) = "0000000000"
                     Next
                     res = -999
@@ -1405,8 +1411,8 @@ Public Class Form6
         Next
         Form1.Enabled = True
         SetWindowPos(Form1.Handle.ToInt32, HWND_TOPMOST, 0, 0, 0, 0, _
-            SWP_NOSIZE)
-        SetWindowPos(Me.Handle.ToInt32, HWND_NOTOPMOST, 0, 0, 0, 0, _
+            SWP_NOMOVE Or SWP_NOSIZE)
+        SetWindowPos(Form1.Handle.ToInt32, HWND_NOTOPMOST, 0, 0, 0, 0, _
             SWP_NOMOVE Or SWP_NOSIZE Or SWP_SHOWWINDOW)
         Me.Close()
         Form1.TabControl1.Enabled = True        '2020/3/28
