@@ -351,8 +351,8 @@ Partial Class Form1
         Dim region As Integer
         Dim wbmp_size As Double
 
-        ' The text is converted to a number for the division, so non-numeric text raises an
-        ' exception before Val runs. The text "100" gives 34.3 and is clamped to 33.
+        ' Val reads the text first, so an empty or non-numeric box counts as 0. The text "100"
+        ' gives 34.3 and is clamped to 33.
         wbmp_size = Val(TextBox7.Text) / 3 + 1 '描画倍率
         If wbmp_size < 1 Then
             wbmp_size = 1

@@ -948,6 +948,8 @@ Public Class Form6
                 If Val(str_array) = 0 Then
                     If n + (n * Int((l_groupe(groupe_handle1, 1) - 1) / n)) <> _
                         n + (n * Int((l_groupe(groupe_handle2, 2) - 1) / n)) Then
+                        ' Across columns, the prompt comes only when a row below it, up to the end
+                        ' of its column (k0), is still scored.
                         k0 = n + n * Int((nfirst - 1) / n)
                         For ll = nfirst To k0
                             str_array = Form1.ListBox1.Items(ll - 1)      '　アンドゥー指示

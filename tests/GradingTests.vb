@@ -29,6 +29,24 @@ Public Class GradingTests
         Assert.True(f.LinkLabel8.Visible)
     End Sub
 
+    ' A root typed with a closing "\" still puts the results in the session folder. After a run,
+    ' a paper change (ComboBox2) answered No keeps the size, and the next change asks again.
+    <Fact>
+    Public Sub LinkLabel15_RootEndingInBackslash_ResultsInSessionFolder_PaperChangeAsksEachTime()
+        Dim root = Path.Combine(Ui.TestRoot, "lanrero-root-" & Guid.NewGuid().ToString("N")) & "\"
+        Dim f = Ui.Grade(Path.Combine(Ui.Sheets, "t0_key_id00000.png"), root, {Path.Combine(Ui.Sheets, "t0_student1_id12345.png")})
+        Assert.StartsWith(" 1,'12345,", SessionText("採点結果.csv")(1))
+
+        f.CheckBox4.Checked = False
+        Ui.MsgAnswers.Enqueue(DialogResult.No)
+        f.ComboBox2.SelectedIndex = 2
+        Assert.Equal(0, f.ComboBox2.SelectedIndex)
+        Ui.MsgAnswers.Enqueue(DialogResult.Yes)
+        f.ComboBox2.SelectedIndex = 2
+        Assert.Equal(2, Ui.Messages.Where(Function(m) m.StartsWith("読み取る用紙のサイズが変更されました。")).Count())
+        Assert.Equal("50", f.TextBox9.Text)
+    End Sub
+
     <Fact>
     Public Sub Button10_StopsRunAfterCurrentSheet()
         Dim stopper As New Timer With {.Interval = 50}

@@ -27,6 +27,8 @@ Public Class KeyReadTests
         Assert.True(f.TabControl1.Visible)
         Assert.Equal(0, f.TabControl1.SelectedIndex)
         f.TextBox1.Text = "2"
+        f.CheckBox1.Checked = False ' not fully automatic: TextBox7 is the user's
+        f.TextBox7.Text = "" ' a cleared magnification box is taken as its least, 10
         f.ListBox1.Items.Clear()
         Ui.Reply(Of lanrero.Dialog3)(Sub(d) d.Cancel_Button.PerformClick())
         f.Button1.PerformClick()
@@ -34,5 +36,6 @@ Public Class KeyReadTests
         Assert.Contains("読み取った正解画像の編集を中断し,同じ画像を再読み込みします。よろしいですか。...Y/N", Ui.Messages)
         Assert.Equal(150, f.ListBox1.Items.Count)
         Assert.Equal("0000000010", f.ListBox1.Items(5))
+        Assert.Equal("10", f.TextBox7.Text)
     End Sub
 End Class

@@ -71,6 +71,30 @@ Public Class PointsTests
         Assert.Contains("haiten_kijun.mrkn", Ui.SessionFiles())
     End Sub
 
+    ' A drag upwards merges the groups it spans; 削除 up to a group clears all of that group's rows.
+    <Fact>
+    Public Sub Form6_UpwardDragMergesGroups_DeleteUpToGroupClearsItsRows()
+        Dim f = Ui.ReadKey(Path.Combine(Ui.Sheets, "t0_key_id00000.png"), Function(d) d.OK_Button)
+        Ui.Pump(700)
+        Dim f6 = lanrero.My.MyProject.Forms.Form6
+        Dim points As Func(Of String, Action(Of lanrero.Dialog1)) = Function(p) Sub(d)
+                                                                                 d.TextBox1.Text = p
+                                                                                 d.OK_Button.PerformClick()
+                                                                             End Sub
+        Dim delete As Action(Of lanrero.Dialog1) = Sub(d)
+                                                       d.RadioButton5.Checked = True
+                                                       d.OK_Button.PerformClick()
+                                                   End Sub
+        Drag(f6, 4, 5, points("2"))
+        Drag(f6, 5, 1, points("3"))
+        Drag(f6, 7, 8, points("1"))
+        Drag(f6, 6, 7, delete)
+        Assert.Equal({"0000000000", "0000000000", "0000000000"}, {f.ListBox1.Items(5), f.ListBox1.Items(6), f.ListBox1.Items(7)})
+        f6.Button1.PerformClick()
+        Ui.Pump(300)
+        AssertGroups(f, {1, 5, 3})
+    End Sub
+
     <Fact>
     Public Sub Mrkn_SavedWithLinkLabel5_IsLoadedWithLinkLabel3_AfterRestart()
         Dim f = ReadKeyAndSetPoints()

@@ -48,4 +48,21 @@ Public Class ResultsTests
         Assert.Equal("マーク文字に'･'は使用しないでください。", Ui.Messages.Last())
         Assert.Equal("123456789A", g.Item(4, 0).Value)
     End Sub
+
+    ' A key of 20 choices a row gives 20-character headers; each preset is offered for them.
+    <Fact>
+    Public Sub HeaderOf20Characters_OffersEveryPreset()
+        Dim data = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data")
+        Dim f = Ui.Grade(Path.Combine(data, "t0_key_20choices.png"), Nothing, {Path.Combine(data, "t0_student_20choices.png")})
+        Ui.ClickLink(f.LinkLabel18)
+        Dim f5 = lanrero.My.MyProject.Forms.Form5
+        f5.RadioButton2.Checked = True
+        Dim g = f5.DataGridView2
+        Assert.Equal("123456789ABCDEFGHIJK", g.Item(2, 0).Value)
+        g.ClearSelection()
+        g.Item(2, 0).Selected = True
+        Ui.Invoke(g, "OnCellMouseUp", New DataGridViewCellMouseEventArgs(2, 0, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        Assert.True(f5.Panel2.Visible)
+        Assert.Equal("0 1 2 3 4 5 6 7 8 9", f5.ComboBox1.Items(8))
+    End Sub
 End Class

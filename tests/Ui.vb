@@ -145,10 +145,14 @@ Module Ui
         Next
     End Sub
 
-    ' Starts, closes Form3 as a user does, reads a key image with LinkLabel1 and answers Dialog3
-    ' with the button that pick chooses.
-    Public Function ReadKey(file As String, pick As Func(Of lanrero.Dialog3, Button)) As lanrero.Form1
+    ' Starts, closes Form3 as a user does (with root typed as the save folder, where given), reads
+    ' a key image with LinkLabel1 and answers Dialog3 with the button that pick chooses.
+    Public Function ReadKey(file As String, pick As Func(Of lanrero.Dialog3, Button), Optional root As String = Nothing) As lanrero.Form1
         Dim f = Start()
+        If root IsNot Nothing Then
+            lanrero.My.MyProject.Forms.Form3.TextBox2.Text = root
+            lanrero.My.MyProject.Forms.Form3.TextBox2.Modified = True
+        End If
         lanrero.My.MyProject.Forms.Form3.Button2.PerformClick()
         ChooseFiles(f.dlgOpen, file)
         Reply(Of lanrero.Dialog3)(Sub(d) pick(d).PerformClick())
@@ -159,7 +163,11 @@ Module Ui
 
     ' Reads the sample key, gives every key row 1 point in the points form (Form6) and grades the files.
     Public Function ReadKeyAndGrade(ParamArray files() As String) As lanrero.Form1
-        Dim f = ReadKey(Path.Combine(Sheets, "t0_key_id00000.png"), Function(d) d.OK_Button)
+        Return Grade(Path.Combine(Sheets, "t0_key_id00000.png"), Nothing, files)
+    End Function
+
+    Public Function Grade(key As String, root As String, files() As String) As lanrero.Form1
+        Dim f = ReadKey(key, Function(d) d.OK_Button, root)
         lanrero.My.MyProject.Forms.Form6.Button4.PerformClick()
         lanrero.My.MyProject.Forms.Form6.Button1.PerformClick()
         ChooseFiles(f.dlgOpen, files.Select(Function(s) Path.Combine(Sheets, s)).ToArray())

@@ -42,4 +42,25 @@ Public Class ViewPrintTests
         Assert.Contains("指定されたファイルはすべて表示できません。", Ui.Messages)
         Assert.True(f.Enabled)
     End Sub
+
+    ' A tall image gets portrait (RadioButton4) and prints upright, on every print.
+    <Fact>
+    Public Sub Button2_PrintsTallImagePortrait_EachTime()
+        Dim f = Ui.Start()
+        lanrero.My.MyProject.Forms.Form3.Button2.PerformClick()
+        Dim tall = IO.Path.Combine(Ui.ConfigDir, "tall.png")
+        Using b As New Bitmap(300, 420)
+            b.Save(tall, Imaging.ImageFormat.Png)
+        End Using
+        Ui.ChooseFiles(f.dlgOpen, tall)
+        Ui.ClickLink(f.LinkLabel17)
+        Ui.Pump(300)
+        Dim f2 = lanrero.My.MyProject.Forms.Form2
+        Assert.True(f2.RadioButton4.Checked)
+        Dim pages As New List(Of String)
+        AddHandler f2.PrintDocument1.PrintPage, Sub(s, e) pages.Add(If(e.PageSettings.Landscape, "landscape ", "portrait ") & If(f2.PictureBox1.Image.Height > f2.PictureBox1.Image.Width, "tall", "wide"))
+        f2.Button2.PerformClick()
+        f2.Button2.PerformClick()
+        Assert.Equal({"portrait tall", "portrait tall"}, pages)
+    End Sub
 End Class
