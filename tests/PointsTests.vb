@@ -3,18 +3,30 @@ Imports System.IO
 ' Points per question: Form6 (配点) driven with the mouse on the key image, Dialog1 answered,
 ' 配点終了 pressed; then the key-and-points file (.mrkn) saved and loaded again.
 Public Class PointsTests
-    ' The display pixel of answer row k (first block) in Form6's picture box, found the way
+    Private Declare Function XOpenDisplay Lib "libX11.so.6" (name As IntPtr) As IntPtr
+    Private Declare Function XKeysymToKeycode Lib "libX11.so.6" (display As IntPtr, keysym As IntPtr) As Byte
+    Private Declare Function XTestFakeKeyEvent Lib "libXtst.so.6" (display As IntPtr, keycode As UInteger, isPress As Integer, delay As IntPtr) As Integer
+    Private Declare Function XFlush Lib "libX11.so.6" (display As IntPtr) As Integer
+
+    ' Holds or lets go of the left Shift key on the X server, where Form6 reads the keyboard.
+    Private Shared Sub Shift(down As Boolean)
+        Static display As IntPtr = XOpenDisplay(IntPtr.Zero)
+        XTestFakeKeyEvent(display, XKeysymToKeycode(display, New IntPtr(&HFFE1)), If(down, 1, 0), IntPtr.Zero)
+        XFlush(display)
+    End Sub
+
+    ' The display pixel of answer row k (30 rows a block) in Form6's picture box, found the way
     ' Form6's get_no_of_cell turns a pixel into a cell.
     Private Shared Function RowPoint(f6 As lanrero.Form6, k As Integer) As Point
         Dim f = lanrero.My.MyProject.Forms.Form1
-        Dim i = f.border_x(1, 1) + 3 - 0.5, j = k + 2 - 0.5
+        Dim i = f.border_x((k - 1) \ 30 + 1, 1) + 3 - 0.5, j = (k - 1) Mod 30 + 3 - 0.5
         Dim b = f6.pctSource00
         Return New Point(CInt((f.corner_x(1) + f.ux * i + f.vx * j) * b.Width / b.Image.Width),
                          CInt((f.corner_y(1) + f.uy * i + f.vy * j) * b.Height / b.Image.Height))
     End Function
 
-    Private Shared Sub Drag(f6 As lanrero.Form6, row1 As Integer, row2 As Integer, answer As Action(Of lanrero.Dialog1))
-        Ui.Reply(answer)
+    Friend Shared Sub Drag(f6 As lanrero.Form6, row1 As Integer, row2 As Integer, answer As Action(Of lanrero.Dialog1))
+        If answer IsNot Nothing Then Ui.Reply(answer)
         Dim p1 = RowPoint(f6, row1), p2 = RowPoint(f6, row2)
         Ui.Invoke(f6.pctSource00, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, p1.X, p1.Y, 0))
         Ui.Invoke(f6.pctSource00, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, p2.X, p2.Y, 0))
@@ -93,6 +105,33 @@ Public Class PointsTests
         f6.Button1.PerformClick()
         Ui.Pump(300)
         AssertGroups(f, {1, 5, 3})
+    End Sub
+
+    ' Shift+click on a group and then on one in the next column pairs them; a row deleted from the
+    ' key between them, with a scored row below it in its column, is offered back first.
+    <Fact>
+    Public Sub Form6_ShiftClickPairAcrossColumns_OffersDeletedRowBack()
+        Dim f = Ui.ReadKey(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data", "t0_key_35rows.png"), Function(d) d.OK_Button)
+        Ui.Pump(700)
+        Dim f6 = lanrero.My.MyProject.Forms.Form6
+        Drag(f6, 9, 9, Sub(d)
+                           d.RadioButton5.Checked = True
+                           d.OK_Button.PerformClick()
+                       End Sub)
+        Assert.Equal("0000000000", f.ListBox1.Items(8))
+        Shift(True)
+        Try
+            Drag(f6, 8, 8, Nothing)
+            Dim p = RowPoint(f6, 31)
+            Ui.Reply(Of lanrero.Dialog1)(Sub(d) d.OK_Button.PerformClick())
+            Ui.Invoke(f6.pctSource00, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0))
+            Ui.Invoke(f6.pctSource00, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0))
+            Ui.Pump(300)
+        Finally
+            Shift(False)
+        End Try
+        Assert.Contains(Ui.Messages, Function(m) m.StartsWith("配点箇所から除外(消去)されています。"))
+        Assert.Equal(f.ListBox2.Items(8), f.ListBox1.Items(8))
     End Sub
 
     <Fact>

@@ -49,6 +49,34 @@ Public Class ResultsTests
         Assert.Equal("123456789A", g.Item(4, 0).Value)
     End Sub
 
+    ' A student who leaves the second row of a two-row group blank has a cell ending in "･"; the
+    ' relabel keeps only the mark given.
+    <Fact>
+    Public Sub Button7_CellOfGroupWithBlankRow_KeepsOnlyTheMarkGiven()
+        Dim f = Ui.ReadKey(Path.Combine(Ui.Sheets, "t0_key_id00000.png"), Function(d) d.OK_Button)
+        Ui.Pump(700)
+        Dim f6 = lanrero.My.MyProject.Forms.Form6
+        PointsTests.Drag(f6, 1, 2, Sub(d)
+                                       d.TextBox1.Text = "3"
+                                       d.OK_Button.PerformClick()
+                                   End Sub)
+        f6.Button1.PerformClick()
+        Ui.ChooseFiles(f.dlgOpen, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data", "t0_student_row2_blank.png"))
+        Ui.ClickLink(f.LinkLabel15)
+        Ui.Pump(300)
+        Ui.ClickLink(f.LinkLabel18)
+        Dim f5 = lanrero.My.MyProject.Forms.Form5
+        f5.RadioButton2.Checked = True
+        Dim g = f5.DataGridView2
+        Assert.Equal("3･", g.Item(2, 1).Value)
+        g.ClearSelection()
+        g.Item(2, 0).Selected = True
+        Ui.Invoke(g, "OnCellMouseUp", New DataGridViewCellMouseEventArgs(2, 0, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        f5.ComboBox1.SelectedIndex = 5
+        f5.Button7.PerformClick()
+        Assert.Equal("C", g.Item(2, 1).Value)
+    End Sub
+
     ' A key of 20 choices a row gives 20-character headers; each preset is offered for them.
     <Fact>
     Public Sub HeaderOf20Characters_OffersEveryPreset()
