@@ -14,7 +14,7 @@ Public Class KeyReadTests
     ' A TIF goes through the page helper (work002.exe); for a key only its first page is read.
     <Fact>
     Public Sub LinkLabel1_ReadsKeyFromFirstPageOfTif()
-        Dim f = Ui.ReadKey(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data", "key_then_sheet.tif"), Function(d) d.Cancel_Button)
+        Dim f = Ui.ReadKey(Path.Combine(Ui.Data, "key_then_sheet.tif"), Function(d) d.Cancel_Button)
         Assert.Equal(150, f.ListBox1.Items.Count)
         Assert.Equal("0010000000", f.ListBox1.Items(0))
         Assert.Equal("1000000000", f.ListBox1.Items(3))

@@ -25,6 +25,19 @@ Public Class PointsTests
                          CInt((f.corner_y(1) + f.uy * i + f.vy * j) * b.Height / b.Image.Height))
     End Function
 
+    ' Dialog1 answers: a number of points, or 削除 (delete the rows from the key).
+    Friend Shared Function Points(p As String) As Action(Of lanrero.Dialog1)
+        Return Sub(d)
+                   d.TextBox1.Text = p
+                   d.OK_Button.PerformClick()
+               End Sub
+    End Function
+
+    Private Shared ReadOnly Delete As Action(Of lanrero.Dialog1) = Sub(d)
+                                                                       d.RadioButton5.Checked = True
+                                                                       d.OK_Button.PerformClick()
+                                                                   End Sub
+
     Friend Shared Sub Drag(f6 As lanrero.Form6, row1 As Integer, row2 As Integer, answer As Action(Of lanrero.Dialog1))
         If answer IsNot Nothing Then Ui.Reply(answer)
         Dim p1 = RowPoint(f6, row1), p2 = RowPoint(f6, row2)
@@ -41,14 +54,8 @@ Public Class PointsTests
         Dim f = Ui.ReadKey(Path.Combine(Ui.Sheets, "t0_key_id00000.png"), Function(d) d.OK_Button)
         Ui.Pump(700)
         Dim f6 = lanrero.My.MyProject.Forms.Form6
-        Drag(f6, 1, 2, Sub(d)
-                           d.TextBox1.Text = "3"
-                           d.OK_Button.PerformClick()
-                       End Sub)
-        Drag(f6, 3, 3, Sub(d)
-                           d.TextBox1.Text = "2"
-                           d.OK_Button.PerformClick()
-                       End Sub)
+        Drag(f6, 1, 2, Points("3"))
+        Drag(f6, 3, 3, Points("2"))
         Drag(f6, 4, 5, Sub(d)
                            d.RadioButton3.Checked = True
                            d.TextBox2.Text = "2"
@@ -58,10 +65,7 @@ Public Class PointsTests
                            d.TextBox1.Text = "4"
                            d.Cancel_Button.PerformClick()
                        End Sub)
-        Drag(f6, 9, 10, Sub(d)
-                            d.RadioButton5.Checked = True
-                            d.OK_Button.PerformClick()
-                        End Sub)
+        Drag(f6, 9, 10, Delete)
         f6.Button1.PerformClick()
         Ui.Pump(300)
         Return f
@@ -89,18 +93,10 @@ Public Class PointsTests
         Dim f = Ui.ReadKey(Path.Combine(Ui.Sheets, "t0_key_id00000.png"), Function(d) d.OK_Button)
         Ui.Pump(700)
         Dim f6 = lanrero.My.MyProject.Forms.Form6
-        Dim points As Func(Of String, Action(Of lanrero.Dialog1)) = Function(p) Sub(d)
-                                                                                 d.TextBox1.Text = p
-                                                                                 d.OK_Button.PerformClick()
-                                                                             End Sub
-        Dim delete As Action(Of lanrero.Dialog1) = Sub(d)
-                                                       d.RadioButton5.Checked = True
-                                                       d.OK_Button.PerformClick()
-                                                   End Sub
-        Drag(f6, 4, 5, points("2"))
-        Drag(f6, 5, 1, points("3"))
-        Drag(f6, 7, 8, points("1"))
-        Drag(f6, 6, 7, delete)
+        Drag(f6, 4, 5, Points("2"))
+        Drag(f6, 5, 1, Points("3"))
+        Drag(f6, 7, 8, Points("1"))
+        Drag(f6, 6, 7, Delete)
         Assert.Equal({"0000000000", "0000000000", "0000000000"}, {f.ListBox1.Items(5), f.ListBox1.Items(6), f.ListBox1.Items(7)})
         f6.Button1.PerformClick()
         Ui.Pump(300)
@@ -111,13 +107,10 @@ Public Class PointsTests
     ' key between them, with a scored row below it in its column, is offered back first.
     <Fact>
     Public Sub Form6_ShiftClickPairAcrossColumns_OffersDeletedRowBack()
-        Dim f = Ui.ReadKey(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data", "t0_key_35rows.png"), Function(d) d.OK_Button)
+        Dim f = Ui.ReadKey(Path.Combine(Ui.Data, "t0_key_35rows.png"), Function(d) d.OK_Button)
         Ui.Pump(700)
         Dim f6 = lanrero.My.MyProject.Forms.Form6
-        Drag(f6, 9, 9, Sub(d)
-                           d.RadioButton5.Checked = True
-                           d.OK_Button.PerformClick()
-                       End Sub)
+        Drag(f6, 9, 9, Delete)
         Assert.Equal("0000000000", f.ListBox1.Items(8))
         Shift(True)
         Try

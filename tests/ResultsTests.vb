@@ -8,6 +8,12 @@ Public Class ResultsTests
         Return lanrero.My.MyProject.Forms.Form5
     End Function
 
+    ' Selects row 0 of column c in the marks grid and lets the mouse go there, which opens Panel2.
+    Private Shared Sub ClickHeader(g As DataGridView, c As Integer)
+        g.Item(c, 0).Selected = True
+        Ui.Invoke(g, "OnCellMouseUp", New DataGridViewCellMouseEventArgs(c, 0, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+    End Sub
+
     <Fact>
     Public Sub LinkLabel2_SavesShownGridAsCsv()
         Dim f5 = GradeAndShowResults()
@@ -33,15 +39,13 @@ Public Class ResultsTests
         f5.RadioButton2.Checked = True
         Dim g = f5.DataGridView2
         g.ClearSelection()
-        g.Item(3, 0).Selected = True
-        Ui.Invoke(g, "OnCellMouseUp", New DataGridViewCellMouseEventArgs(3, 0, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        ClickHeader(g, 3)
         Assert.True(f5.Panel2.Visible)
         f5.ComboBox1.SelectedIndex = 5
         f5.Button7.PerformClick()
         Assert.Equal({"ABCDEFGHIJ", "A", "A･B", "A"}, Enumerable.Range(0, 4).Select(Function(r) CStr(g.Item(3, r).Value)))
 
-        g.Item(4, 0).Selected = True
-        Ui.Invoke(g, "OnCellMouseUp", New DataGridViewCellMouseEventArgs(4, 0, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        ClickHeader(g, 4)
         f5.TextBox1.Text = "A･B"
         Ui.Invoke(f5.TextBox1, "OnClick", EventArgs.Empty)
         f5.Button7.PerformClick()
@@ -56,12 +60,9 @@ Public Class ResultsTests
         Dim f = Ui.ReadKey(Path.Combine(Ui.Sheets, "t0_key_id00000.png"), Function(d) d.OK_Button)
         Ui.Pump(700)
         Dim f6 = lanrero.My.MyProject.Forms.Form6
-        PointsTests.Drag(f6, 1, 2, Sub(d)
-                                       d.TextBox1.Text = "3"
-                                       d.OK_Button.PerformClick()
-                                   End Sub)
+        PointsTests.Drag(f6, 1, 2, PointsTests.Points("3"))
         f6.Button1.PerformClick()
-        Ui.ChooseFiles(f.dlgOpen, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data", "t0_student_row2_blank.png"))
+        Ui.ChooseFiles(f.dlgOpen, Path.Combine(Ui.Data, "t0_student_row2_blank.png"))
         Ui.ClickLink(f.LinkLabel15)
         Ui.Pump(300)
         Ui.ClickLink(f.LinkLabel18)
@@ -70,8 +71,7 @@ Public Class ResultsTests
         Dim g = f5.DataGridView2
         Assert.Equal("3･", g.Item(2, 1).Value)
         g.ClearSelection()
-        g.Item(2, 0).Selected = True
-        Ui.Invoke(g, "OnCellMouseUp", New DataGridViewCellMouseEventArgs(2, 0, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        ClickHeader(g, 2)
         f5.ComboBox1.SelectedIndex = 5
         f5.Button7.PerformClick()
         Assert.Equal("C", g.Item(2, 1).Value)
@@ -80,16 +80,14 @@ Public Class ResultsTests
     ' A key of 20 choices a row gives 20-character headers; each preset is offered for them.
     <Fact>
     Public Sub HeaderOf20Characters_OffersEveryPreset()
-        Dim data = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data")
-        Dim f = Ui.Grade(Path.Combine(data, "t0_key_20choices.png"), Nothing, {Path.Combine(data, "t0_student_20choices.png")})
+        Dim f = Ui.Grade(Path.Combine(Ui.Data, "t0_key_20choices.png"), Nothing, {Path.Combine(Ui.Data, "t0_student_20choices.png")})
         Ui.ClickLink(f.LinkLabel18)
         Dim f5 = lanrero.My.MyProject.Forms.Form5
         f5.RadioButton2.Checked = True
         Dim g = f5.DataGridView2
         Assert.Equal("123456789ABCDEFGHIJK", g.Item(2, 0).Value)
         g.ClearSelection()
-        g.Item(2, 0).Selected = True
-        Ui.Invoke(g, "OnCellMouseUp", New DataGridViewCellMouseEventArgs(2, 0, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        ClickHeader(g, 2)
         Assert.True(f5.Panel2.Visible)
         Assert.Equal("0 1 2 3 4 5 6 7 8 9", f5.ComboBox1.Items(8))
     End Sub

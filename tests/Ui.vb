@@ -10,6 +10,8 @@ Module Ui
     Private WithEvents ticker As Timer
 
     Public ReadOnly Sheets As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "shared", "sheets"))
+    ' The tests' own sheets (tests/data).
+    Public ReadOnly Data As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data"))
     ' The tests' settings folders, emptied once a run: under Mono the program's files lie flat in it,
     ' and a file dialog that opens on a folder of thousands of entries can hang.
     Public ReadOnly TestRoot As String = NewTestRoot()
