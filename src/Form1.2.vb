@@ -526,7 +526,7 @@ read_err:
 
 	End Sub
 
-	Private Sub cler_groupe()
+	Private Sub clear_groupe()
 		Dim g(Max_groupe_count) As Integer
 		Dim i As Integer
 		Dim j As Integer

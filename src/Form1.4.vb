@@ -446,7 +446,7 @@ serr:
                 Set_ini()
                 const_borderflg = False
                 seikaifilenam = "" '正解ファイル名を無効にして新たな正解ファイルを選択可能にする
-                cler_groupe()       '正解作成グループボックスを初期化
+                clear_groupe()       '正解作成グループボックスを初期化
                 load_seikai()       '正解画像読込み
                 If seikaifilenam = "" Then
                     disp_seikai_set(False)        '正解データの再読込抑止
@@ -557,7 +557,7 @@ serr:
         Dim mojifont As New Font("Arial", 10)
         Dim mojifont_S As New Font("Arial", 7.5)
         Dim renp As New SolidBrush(Color.Red)
-        Dim sokutei_thresholdhreshold As Double
+        Dim sokutei_threshold As Double
 
         Dim xtmp As Integer     '横位置
         Dim ftmp As Integer     '明度列
@@ -566,16 +566,16 @@ serr:
         Dim hk0 As Integer
         Dim hkgaka As Integer
 
-        sokutei_thresholdhreshold = (Val(TextBox6.Text)) / 100
-        '不透明数字表示  sokutei_thresholdhreshold
-        xtmp = PictureBox1.Width * sokutei_thresholdhreshold
+        sokutei_threshold = (Val(TextBox6.Text)) / 100
+        '不透明数字表示  sokutei_threshold
+        xtmp = PictureBox1.Width * sokutei_threshold
         g.DrawString(Y_, mojifont, renp, xtmp - 5, 24)
         g.DrawString(Y_ï, mojifont_S, _
             Brushes.Chocolate, xtmp, 20)
         hkgaka = PictureBox1.Height - 15
         hk0 = hkgaka + 3
 
-        xtmp = PictureBox1.Width * sokutei_thresholdhreshold
+        xtmp = PictureBox1.Width * sokutei_threshold
 
         g.DrawString("|", mojifont_S, renp, xtmp - 3, hkgaka)
 
@@ -716,7 +716,7 @@ close_f:
                 Me.Enabled = True
                 Exit Sub
             End If
-            cler_groupe()         '正解データ入力系グループボックスを初期化する
+            clear_groupe()         '正解データ入力系グループボックスを初期化する
 
             If parameter <> "" Then
                 On Error Resume Next
@@ -747,17 +747,17 @@ kakunin:
         'マークシートの傾きを補正する
         Label25.Show()
         Application.DoEvents()
-        Dim dlgTevt As String = "読み込んだ画像が1度以上傾いています。" & _
+        Dim dlgText As String = "読み込んだ画像が1度以上傾いています。" & _
             "角度補正をすると誤読は少なくなります。" & vbCrLf & vbCrLf & _
             "この作業には少し時間がかかります。よろしいですか？"
-        dlgTevt = dlgTevt + vbCrLf + vbCrLf + _
+        dlgText = dlgText + vbCrLf + vbCrLf + _
             "キャンセル　を選択すると角度の補正は行わず、作業は継続します。"
 
         Dim answer As MsgBoxResult
         If msg_flg = False Then
             ' The confirmation appears only when msg_flg is False; passing True rotates without
             ' asking.
-            answer = MsgBox(dlgTevt, MsgBoxStyle.OkCancel)
+            answer = MsgBox(dlgText, MsgBoxStyle.OkCancel)
 
             If answer = MsgBoxResult.Cancel Then
                 Label25.Hide()
@@ -836,13 +836,13 @@ kakunin:
     Private Function dmcnv(ByVal dm As String, ByVal ttle_ As String) As String
         Dim hwk As Integer
         Dim retn As String = ""
-        Dim wardks As String
+        Dim separator As String
         Dim kazu As Integer = Len(dm) - 1
         If kazu < 0 Then
         Else
             Dim cnt As Integer = 0
             Dim cmp As String
-            wardks = ""
+            separator = ""
             ' Each "1" at position i appends character i of ttle_, and later hits are joined with
             ' "･". So "0101" with "ABCD" gives "B･D". An empty dm gives "". ttle_ must be at least
             ' as long as the position of the last "1".
@@ -851,9 +851,9 @@ kakunin:
                 If cmp = "1" Then
                     cnt = cnt + 1
                     If cnt > 1 Then
-                        wardks = "･"
+                        separator = "･"
                     End If
-                    retn = retn + wardks + ttle_.Substring(hwk, 1)
+                    retn = retn + separator + ttle_.Substring(hwk, 1)
                 End If
             Next
         End If

@@ -137,7 +137,7 @@ Partial Friend Class Form1
     Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
 
         Dim save_saiten As String
-        ' seikaifilenam and read_end are kept here and restored after Set_ini and cler_groupe,
+        ' seikaifilenam and read_end are kept here and restored after Set_ini and clear_groupe,
         ' whatever those two do to them.
         save_saiten = seikaifilenam
 
@@ -148,7 +148,7 @@ Partial Friend Class Form1
         right_end = read_end
 
         Call Set_ini()
-        Call cler_groupe()
+        Call clear_groupe()
 
         seikaifilenam = save_saiten
         read_end = right_end

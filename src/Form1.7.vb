@@ -709,8 +709,8 @@ HAND:
         Dim as_v As Integer
         ' The tables are indexed by paper_size_index, 0 to 3. The column count goes to TextBox9
         ' and the row count to TextBox8, so index 1 gives 59 columns and 30 rows.
-        Dim german_page() As Integer = New Integer() {74, 59, 50, 36}
-        Dim german_saikadan() As Integer = New Integer() {33, 30, 23, 33}
+        Dim def_yoko_su() As Integer = New Integer() {74, 59, 50, 36}
+        Dim def_tate_su() As Integer = New Integer() {33, 30, 23, 33}
         Dim msgtext As String
 
         ' A True flag makes this handler return once and clear it. It is set before each change
@@ -738,11 +738,11 @@ HAND:
         End If
 
         paper_size_index = ComboBox2.SelectedIndex
-        TextBox9.Text = german_page(paper_size_index)
-        TextBox8.Text = german_saikadan(paper_size_index)
+        TextBox9.Text = def_yoko_su(paper_size_index)
+        TextBox8.Text = def_tate_su(paper_size_index)
 
-        TextBox12.Text = german_page(paper_size_index)
-        TextBox13.Text = german_saikadan(paper_size_index)
+        TextBox12.Text = def_yoko_su(paper_size_index)
+        TextBox13.Text = def_tate_su(paper_size_index)
         cmbo_path = True
         ComboBox1.SelectedIndex = ComboBox2.SelectedIndex
         cmbo_path = True

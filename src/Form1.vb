@@ -28,7 +28,7 @@ Partial Friend Class Form1
     Dim chk_flg As Boolean
     Dim seikai_saikadan_no_ue_hidarihasi As Boolean
     Dim get_pos_cnt As Integer
-    Dim markunifofile_name As String
+    Dim markuninfo_file_name As String
     Dim start_form_width As Integer
     Dim start_form_height As Integer
     Dim b_flg As Boolean
@@ -186,7 +186,7 @@ Partial Friend Class Form1
     ''' </summary>
     Private Sub del_result_dir()
         ' 検索するフォルダへのパス
-        Dim killme As String
+        Dim sub_dir As String
         Dim i, j As Integer
         Dim MyCnt, mymax As Integer
         Dim dri1 As String
@@ -202,11 +202,11 @@ Partial Friend Class Form1
         mymax = ListBox4.Items.Count
         If mymax = 0 Then Exit Sub
         For i = 0 To (mymax - 1)
-            killme = ListBox4.Items(i)
-            MyCnt = Directory.GetFileSystemEntries(killme).Length
+            sub_dir = ListBox4.Items(i)
+            MyCnt = Directory.GetFileSystemEntries(sub_dir).Length
             If MyCnt = 0 Then
                 'フォルダが空なら削除
-                Directory.Delete(killme, False)
+                Directory.Delete(sub_dir, False)
             Else
                 '空でない
             End If
@@ -228,9 +228,9 @@ Partial Friend Class Form1
         ' the reader matches values by position only. Input splits on commas, so a comma typed
         ' into a saved text box shifts every later value.
         On Error GoTo file_read_err
-        markunifofile_name = doc_folder & "\markuninfo\markuninfo.txt"
+        markuninfo_file_name = doc_folder & "\markuninfo\markuninfo.txt"
         FileClose(1)
-        FileOpen(1, markunifofile_name, OpenMode.Output)
+        FileOpen(1, markuninfo_file_name, OpenMode.Output)
         Print(1, Form3.TextBox2.Text)
         Print(1, vbCrLf)
         ' Placeholder line; the reader reads it and throws it away.
@@ -576,8 +576,8 @@ fin:
         Dim folder_name As String = Space(0), buf As String, bufn As String
         buf = "1"
         bufn = doc_folder
-        markunifofile_name = doc_folder & "\markuninfo\markuninfo.txt"
-        If File.Exists(markunifofile_name) = False Then
+        markuninfo_file_name = doc_folder & "\markuninfo\markuninfo.txt"
+        If File.Exists(markuninfo_file_name) = False Then
             markuninfo_file_set()
         Else
         End If

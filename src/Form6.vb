@@ -11,7 +11,7 @@ Public Class Form6
     Private Const SWP_NOSIZE As Int16 = &H1S
     Private Const SWP_NOMOVE As Int16 = &H2S
     Private Const SWP_SHOWWINDOW As Int16 = &H40S
-    Private ccccc As Integer
+    Private pen_halved_flg As Integer
     Private shft_count As Integer
     Private sc_bar As Double    '         '倍率を保存
     Private groupe01 As Integer
@@ -176,7 +176,7 @@ Public Class Form6
         If Label14.Text = "2" Then Exit Sub     '配点ボタンをもう一度クリックしたとき
 
         paint_flg = 0
-        ccccc = 0
+        pen_halved_flg = 0
         shft_count = 0
         c_flg = ""
         VScrollBar1.Hide()      '　2020/4/1
@@ -262,7 +262,7 @@ Public Class Form6
             Next
         End If
         pct_mnu = 0
-        ccccc = 0
+        pen_halved_flg = 0
         Me.Cursor = Cursors.Default
         Form1.pctSource.Cursor = Cursors.Default
         Form1.Cursor = Cursors.Default
@@ -660,14 +660,14 @@ Public Class Form6
                 Exit Sub
             End If
             If kijutu_waku_sinki_x1 > 0 And kijutu_waku_sinki_y1 > 0 And paint_flg >= 0 And mouse_down = True Then
-                Dim doy As Double = pctSource00.Width / pctSource00.Image.Width      'ズームの幅と高さの比率
-                Dim dox As Double = pctSource00.Height / pctSource00.Image.Height
+                Dim dox As Double = pctSource00.Width / pctSource00.Image.Width      'ズームの幅と高さの比率
+                Dim doy As Double = pctSource00.Height / pctSource00.Image.Height
                 ' The new written-answer box is clamped inside the sheet. x2 stays 10 px left of
                 ' the midpoint of the right corners, and y2 stays one row plus 5 px above the
                 ' midpoint of the bottom corners.
-                Dim ooy As Integer = dox * (Form1.corner_y(3) - Form1.corner_y(4)) / Val(Form1.TextBox8.Text)      ' 　　　　　　　　
-                Dim oox As Integer = doy * (Form1.corner_x(3) + Form1.corner_x(4)) / 2
-                Dim ooy_c As Integer = dox * (Form1.corner_y(3) + Form1.corner_y(2)) / 2    '  枠のY座標の位置
+                Dim ooy As Integer = doy * (Form1.corner_y(3) - Form1.corner_y(4)) / Val(Form1.TextBox8.Text)      ' 　　　　　　　　
+                Dim oox As Integer = dox * (Form1.corner_x(3) + Form1.corner_x(4)) / 2
+                Dim ooy_c As Integer = doy * (Form1.corner_y(3) + Form1.corner_y(2)) / 2    '  枠のY座標の位置
                 If e.X > oox - 10 Then          '　枠のX座標の位置
                     kijutu_waku_sinki_x2 = oox - 10
                 Else
@@ -733,8 +733,8 @@ Public Class Form6
             ' bmp.Width / box width keeps it about 3.5 px on screen. For example, 2480 px shown at
             ' 1000 px gives Int(8.68 + 0.5) = 9. The first call after Form_ini halves it.
             pen_rivs.Width = Int(3.5 * (bmp.Width / pctSource00.Width) + 0.5)
-            If ccccc = 0 Then
-                ccccc = 1
+            If pen_halved_flg = 0 Then
+                pen_halved_flg = 1
                 pen_rivs.Width = pen_rivs.Width / 2
             End If
             '
@@ -1199,14 +1199,14 @@ Public Class Form6
         End If
         Dim rect, rect2 As Groupe_rect
         Dim g As Graphics
-        Dim doy As Double       'ズームの幅と高さの比率
-        Dim dox As Double
+        Dim dox As Double       'ズームの幅と高さの比率
+        Dim doy As Double
         Dim by, bx As Single        ' マウスボタンダウンの行列別の幅と高さ
         Dim i1, i2, j1, j2 As Single
         Dim kl, kj As Single
         Dim sw, sh As Single
         Dim moji = New Font("ＭＳ ゴシック", 16, FontStyle.Bold)
-        Dim faepen = New Pen(Color.FromArgb(255, 0, 100, 200))
+        Dim frame_pen = New Pen(Color.FromArgb(255, 0, 100, 200))
         Dim pen_my = New Pen(Color.Lime)
         Dim kk, kv, kh As Integer
         Dim kai_sx, kai_sy As String
@@ -1219,8 +1219,8 @@ Public Class Form6
             groupe02 = 0
             c_flg = ""
         End If
-        doy = pctSource00.Width / pctSource00.Image.Width      'ズームの幅と高さの比率
-        dox = pctSource00.Height / pctSource00.Image.Height
+        dox = pctSource00.Width / pctSource00.Image.Width      'ズームの幅と高さの比率
+        doy = pctSource00.Height / pctSource00.Image.Height
         by = (Form1.corner_y(2) - Form1.corner_y(1)) / Val(Form1.TextBox8.Text)      ' 行×列の短形行
         bx = (Form1.corner_x(4) - Form1.corner_x(1)) / Val(Form1.TextBox9.Text)
         Select Case paint_flg
@@ -1230,13 +1230,13 @@ Public Class Form6
                 bx = 0
                 rect = get_g_rect(groupe01)
                 rect2 = get_g_rect(groupe02)
-                j1 = Int(dox * rect.g_y0)
-                i1 = Int(doy * (rect.g_x0 - bx)) - (0.15 * bx)
-                i2 = Int(doy * (rect2.g_x1 - rect.g_x0)) + (0.15 * bx)
-                j2 = Int(dox * (rect2.g_y1 - rect.g_y0))
-                faepen.Width = 3
-                faepen.Color = Color.Red
-                g.DrawRectangle(faepen, i1, j1, i2, j2)
+                j1 = Int(doy * rect.g_y0)
+                i1 = Int(dox * (rect.g_x0 - bx)) - (0.15 * bx)
+                i2 = Int(dox * (rect2.g_x1 - rect.g_x0)) + (0.15 * bx)
+                j2 = Int(doy * (rect2.g_y1 - rect.g_y0))
+                frame_pen.Width = 3
+                frame_pen.Color = Color.Red
+                g.DrawRectangle(frame_pen, i1, j1, i2, j2)
             Case 2
                 Dim n1, n2 As Integer          'グループ始点の行列番号
                 n1 = l_groupe(groupe01, 1)
@@ -1245,10 +1245,10 @@ Public Class Form6
                 ' runs from n1 down to the column's end.
                 kk = m + (m * Int((n1 - 1) / m))   ' 行列から行No.を求める
                 rect = get_g_rect(groupe01)
-                j1 = Int(dox * rect.g_y0)
-                i1 = Int(doy * rect.g_x0)
-                i2 = Int(doy * (rect.g_x1 - rect.g_x0))
-                j2 = Int(dox * ((kk - n1) + 1) * by)   ' 行数（線の長さ）
+                j1 = Int(doy * rect.g_y0)
+                i1 = Int(dox * rect.g_x0)
+                i2 = Int(dox * (rect.g_x1 - rect.g_x0))
+                j2 = Int(doy * ((kk - n1) + 1) * by)   ' 行数（線の長さ）
                 pen_my.Color = Color.Lime
                 pen_my.Width = 4
                 g.DrawRectangle(pen_my, i1, j1, i2, j2)
@@ -1264,10 +1264,10 @@ Public Class Form6
                 kh = m * Int((n2 - 1) / m)     'n2の列の行数
                 If kk <> kh Then Exit Sub
                 rect = get_g_rect(groupe01)
-                j1 = Int(dox * rect.g_y0)
-                i1 = Int(doy * rect.g_x0)
-                i2 = Int(doy * (rect.g_x1 - rect.g_x0))
-                j2 = Int(dox * ((kk - n1) + 1) * by)   ' 行数（線の長さ）
+                j1 = Int(doy * rect.g_y0)
+                i1 = Int(dox * rect.g_x0)
+                i2 = Int(dox * (rect.g_x1 - rect.g_x0))
+                j2 = Int(doy * ((kk - n1) + 1) * by)   ' 行数（線の長さ）
                 pen_my.Width = 4
                 g.DrawRectangle(pen_my, i1, j1, i2, j2)
                 kl = i2 + i1
@@ -1282,10 +1282,10 @@ Public Class Form6
                 Next
                 If kv > n2 Then Exit Sub
                 rect = get_g_rect(groupe02)
-                j1 = Int(dox * (rect.g_y0 + (0 - n2 + kv) * by))
-                i1 = Int(doy * rect.g_x0)
-                i2 = Int(doy * (rect.g_x1 - rect.g_x0))
-                j2 = Int(dox * ((n2 - kv) + 1) * by)    ' 行数（線の長さ）
+                j1 = Int(doy * (rect.g_y0 + (0 - n2 + kv) * by))
+                i1 = Int(dox * rect.g_x0)
+                i2 = Int(dox * (rect.g_x1 - rect.g_x0))
+                j2 = Int(doy * ((n2 - kv) + 1) * by)    ' 行数（線の長さ）
                 pen_my.Width = 4
                 pen_my.Color = Color.Lime
                 g.DrawRectangle(pen_my, i1, j1, i2, j2)
@@ -1309,18 +1309,18 @@ Public Class Form6
             Dim moji1 As String = ""
             Dim col As Color = Color.Blue
             pen_my.Width = 3
-            doy = pctSource00.Width / pctSource00.Image.Width      'ズームの幅と高さの比率
-            dox = pctSource00.Height / pctSource00.Image.Height
+            dox = pctSource00.Width / pctSource00.Image.Width      'ズームの幅と高さの比率
+            doy = pctSource00.Height / pctSource00.Image.Height
             by = (Form1.corner_y(2) - Form1.corner_y(1)) / Val(Form1.TextBox8.Text)      ' 行×列の短形行
             bx = (Form1.corner_x(4) - Form1.corner_x(1)) / Val(Form1.TextBox9.Text)
 
             For kk = 1 To kijutu_waku_count
                 ' Written-answer boxes are stored in cell units from corner 1. Multiplying by
-                ' bx/by gives image pixels, and doy/dox then scale to display pixels.
-                i1 = (Form1.corner_x(1) + (kijutuwaku_x_1(kk) * bx)) * doy
-                j1 = (Form1.corner_y(1) + (kijutuwaku_y_1(kk) * by)) * dox
-                i2 = ((Form1.corner_x(1) + (kijutuwaku_x_2(kk) * bx)) * doy) - i1
-                j2 = ((Form1.corner_y(1) + (kijutuwaku_y_2(kk) * by)) * dox) - j1
+                ' bx/by gives image pixels, and dox/doy then scale to display pixels.
+                i1 = (Form1.corner_x(1) + (kijutuwaku_x_1(kk) * bx)) * dox
+                j1 = (Form1.corner_y(1) + (kijutuwaku_y_1(kk) * by)) * doy
+                i2 = ((Form1.corner_x(1) + (kijutuwaku_x_2(kk) * bx)) * dox) - i1
+                j2 = ((Form1.corner_y(1) + (kijutuwaku_y_2(kk) * by)) * doy) - j1
                 moji1 = "No." + Str(kk).Trim() + vbCrLf
                 ' A partial score shows as "total(△partial)".
                 If kijutu_bubun_ten(kk) > 0 Then
