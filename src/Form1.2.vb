@@ -40,8 +40,6 @@ Partial Friend Class Form1
 
 
 	Private seikai_blank_filenam As String
-	Dim org_f_9 As String
-	Dim org_f_10 As String
 	Public kijutuwaku_x_1() As Double, kijutuwaku_x_2() As Double
 	Public kijutuwaku_y_1() As Double, kijutuwaku_y_2() As Double
 	Public kijutu_tokuten() As Integer, kijutu_bubun_ten() As Integer
@@ -74,7 +72,6 @@ Partial Friend Class Form1
 		Dim b_x As Integer
 		Dim dat_y As Integer
 		Dim dat_x As Integer
-		Dim j As Integer
 		Dim i As Integer
 		Dim a As Integer
 		Dim w_x As Integer

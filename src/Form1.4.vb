@@ -422,7 +422,6 @@ serr:
         '実行済みの正解データがある場合は再入力を求める ,
         ' basic_infole.txtファイル有効時
 
-        Dim writer(2) As String
         Dim prs As Integer
 
         '念の為　以前の選択情報でダイアログを初期化する
@@ -657,7 +656,6 @@ serr:
     Private Sub end_()
         On Error Resume Next
         Dim prs As Integer
-        Dim cmd_outs(3) As String
 
         markuninfo_file_set()
         prs = MsgBox("プログラムを終了します。", MsgBoxStyle.OkCancel)

@@ -885,11 +885,6 @@ LB0:
     End Sub
 
     Private Sub ComboBox3_SelectedIndexChanged(sender As Object, e As EventArgs)
-        Dim hozon_f As Integer
-
-        Dim sflx_c As Integer(), tkstj_c As Integer()
-        Dim mkrlhd As Boolean, mrff As Boolean, jmfrhr As Boolean
-
     End Sub
 
 

@@ -6,14 +6,10 @@ Partial Friend Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Function get_corner() As Integer
-        Dim today_no As String
-        Dim sonota_cnt, sonota_cnt2 As Integer
-        Dim ii, jj As Integer
-        Dim color_t As Color
+        Dim ii As Integer
         Dim found_flg As Boolean
-        Dim x, y, x2, y2 As Integer
+        Dim x, y As Integer
         Dim x_start, y_start, x_end, y_end As Integer
-        Dim bairitu As Double
 
         found_flg = False
         ux = 0
@@ -167,20 +163,14 @@ Partial Friend Class Form1
     ''' seikai_gazou_or_not False it only runs get_pos_x and returns 9898, -999 or 999.
     ''' </summary>
     Private Function get_angle_new(seikai_gazou_or_not As Boolean) As Integer
-        Dim x, y, xu, xv, yu, yv, u_sa, v_sa As Double
+        Dim x, y As Double
         Dim i, j, k As Integer
         Dim x2 As Double
-        Dim x3 As Double
-        Dim x4 As Double
         Dim y2 As Double
-        Dim y3 As Double
-        Dim y4 As Double
-        Dim flg, flg2, flg3 As Boolean
+        Dim flg As Boolean
         Dim lll As Integer
-        Dim cell_x, cell_x1, cell_x2, cell_x21, cell_x22 As Double
-        Dim cell_y, cell_y1, cell_y2 As Double
-        Dim cell_xx, cell_yy As Double
-        Dim muko_cell_cnt As Integer
+        Dim cell_x As Double
+        Dim cell_y As Double
         Dim kk, ss As Integer
         Dim bairitu As Double
         Dim uu, xx, yy As Double
@@ -193,7 +183,6 @@ Partial Friend Class Form1
             GoTo error_ret
         End If
 
-        Dim chk_flg_5 As Boolean
 
         ' This is the sine of the tilt of the edge from corner 1 to corner 4, and Asin turns it
         ' into radians.
@@ -394,49 +383,24 @@ error_ret:
         Dim bunsi, bunbo As Double
         Dim x, y, x2, y2 As Double
         Dim tmp As Integer
-        Dim ueno_cell_cnt As Integer
-        Dim ueno_cell As Integer
-        Dim ueno_cell_bairitu_max As Integer
-        Dim ueno_cell_bairitu_min As Integer
-        Dim DeltaX, DeltaY As Double
-        Dim DeltaX2, DeltaY2 As Double
-        Dim ueno_cell_bairitu_max_keisan_nan_kai_imgemachi As Integer
-        Dim ueno_cell_bairitu_max_keisan_nan_kai As Integer
-
-        Dim ueno_cell_no As Integer
         Dim ii, kk, ss As Integer
         Dim border_flg(hyou_yoko_su + 1) As Integer
         Dim border_sum(hyou_yoko_su + 1) As Integer
-        Dim cell_count(200) As Integer
-        Dim cell_sum As Integer
         Dim flg As Boolean
-        Dim no_7_cnt As Integer
         Dim x_syori_nan_kai_imgemachi As Integer
-        Dim x_syori_nan_kai As Integer
-        Dim disp_flg As Boolean
-        Dim chk_cnt As Integer
         Dim i As Integer
-        Dim kugami_ii As Integer
-        Dim kugami_jj As Integer
 
         Dim ttt As Color
         Dim rx, gx, bx, hk As Integer
         Dim cell_yakotai_flg As Integer
 
-        Dim cell_janpu_bairitu As Double
-        Dim cell_janpu_border As Double
         Dim tmp_cell_janpu_border As Double
-        Dim cell_janpu_cnt As Integer
-        Dim i_max As Integer
-        Dim ueno_restore_cnt As Integer
         Dim uuu As Long
-        Dim kaishi_mark_ari As Boolean
         Dim j As Integer
         Dim cell_xx2 As Double
         Dim xx1, xx2, yy1, yy2 As Double
         Dim sss As Integer
 
-        Dim wWk As String
 
         Dim dx, dy As Double
 
@@ -767,12 +731,10 @@ Exit_Sub:
     ''' </summary>
     Private Function multiimage_to_img(ByVal pdf_file_path As String, ByVal seikai_or_not As Boolean, ByVal file_syu As String) As Integer
         Dim myProcess As New System.Diagnostics.Process
-        Dim ff As Integer
         Dim ee As Integer
         Dim exe_file_path As String
         Dim retCode As Integer
         Dim seikai_or_not_flg As String
-        Dim tmpfolder As String
 
         multiimage_to_img = 0
 
@@ -783,7 +745,6 @@ Exit_Sub:
             seikai_or_not_flg = "true"
         End If
 
-        Dim err_cnt As String
         exe_file_path = ""
         ee = 0
 

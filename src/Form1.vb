@@ -46,7 +46,7 @@ Partial Friend Class Form1
 
     Public Sub Set_ini()
         Dim i As Integer
-        Dim Dir, Dir2 As String
+        Dim Dir As String
         Dim MyDirInfo As DirectoryInfo
         doc_folder = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
         out_folder = doc_folder & "\markuninfo\workspace"
@@ -187,7 +187,7 @@ Partial Friend Class Form1
     Private Sub del_result_dir()
         ' 検索するフォルダへのパス
         Dim sub_dir As String
-        Dim i, j As Integer
+        Dim i As Integer
         Dim MyCnt, mymax As Integer
         Dim dri1 As String
         dri1 = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
@@ -427,8 +427,7 @@ fin:
         ' flg maps a saved "0" or "1" to False or True. Any other number is out of range, which
         ' jumps to the error handler.
         Dim buf2, ff As String, xx As Integer, flg(1) As Boolean
-        Dim st_tim As Date = DateTime.Now
-        Dim dri As String = Space(0), drip As String = Space(0)
+        Dim dri As String = Space(0)
 
         flg(1) = True
         flg(0) = False
@@ -612,7 +611,6 @@ fin:
         Dim myinfo As DirectoryInfo
         Dim myfolder As String
         Dim myday As DateTime
-        Dim xx As Integer
 
         folder = RTrim(LTrim(Form3.TextBox2.Text))
         myday = DateTime.Now

@@ -1,12 +1,8 @@
 Public Class Form2
-    Dim page As Integer = 1
 
     Dim noop As Boolean
     Dim noresize As Boolean
-    Dim prn_cnt As Integer
 
-    Dim p_b5 As System.Drawing.Printing.PaperSize
-    Dim p_a4 As System.Drawing.Printing.PaperSize
 
     Private Const HWND_NOTOPMOST As Short = -2
     Private Const HWND_TOPMOST As Short = -1

@@ -123,7 +123,6 @@ Public Class Form5
             cmbo_text_sub(9) = "1a2b3c4d5e6f7g8h9i0"
 
 
-            Dim mo As Integer = 0
             Dim slen As Integer = 0
             Dim max As Integer = 0
             For i As Integer = 1 To DataGridView2.ColumnCount - 3

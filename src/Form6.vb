@@ -42,26 +42,16 @@ Public Class Form6
     Public Const Max_groupe_count As Integer = 500
     Dim groupe_handle1 As Integer
     Dim groupe_handle2 As Integer
-    Dim groupe_handle0 As Integer
-    Dim groupe_handle_count As Integer
     Dim mouse_down As Boolean
-    Dim no_groupe_handle1 As cell_poit
     Dim no_groupe_handle2 As cell_poit
     Dim pct_mnu As Integer
-    Dim haiten_no_0 As Integer
-    Dim haiten_no_1 As Integer
-    Dim sheet_dat(500) As String
     Dim tokubetu As Integer
     Dim pointinpok As Boolean
     Dim l_groupe(500, 3) As Integer
-    Dim l_OK_count As Integer
-    Dim l_OK_no(20) As Integer
     Dim flg As Boolean
-    Dim readflg As Integer
     Dim bmp As Bitmap
     Dim kijutu_waku_max_su As Integer = Form1.kijutu_waku_su_max
     Dim kijutuwaku_x_1(kijutu_waku_max_su) As Double        '記述式解答欄の２つの頂点座標(四角)を保持 
-    Dim new_file_flg As Boolean = False
     Dim kijutuwaku_x_2(kijutu_waku_max_su) As Double
     Dim kijutuwaku_y_1(kijutu_waku_max_su) As Double
     Dim kijutuwaku_y_2(kijutu_waku_max_su) As Double
@@ -74,10 +64,8 @@ Public Class Form6
     Dim kijutu_waku_sinki_x2 As Integer
     Dim kijutu_waku_sinki_y2 As Integer
     Dim haiten_place As Groupe_rect
-    Dim start_flg As Boolean = False
     Dim mouse_shft_down_width As Integer
     Dim tmp_groupe_handle As Integer
-    Dim sft_g_handle As Integer
     Dim c_flg As String
     '配点終了ボタン
     Private Sub End_()
@@ -453,7 +441,7 @@ Public Class Form6
         '
         '   行列番号から解答欄番号を求めます
         '
-        Dim ii, jj As Integer
+        Dim ii As Integer
         max_suu = Val(Form1.TextBox8.Text)
         max_r = Val(Form1.TextBox9.Text)
         get_kaitouran_no = 0
@@ -562,7 +550,6 @@ Public Class Form6
     '
     Private Function yohaku_nai(e_x As Integer, e_y As Integer, flg_mouse As String) As Boolean
         Dim bito As Integer
-        Dim oik As Integer
 
         Dim oi As Double = pctSource00.Image.Width / pctSource00.Width
         Dim oj As Double = pctSource00.Image.Height / pctSource00.Height
@@ -578,7 +565,7 @@ Public Class Form6
             '
             '   記述枠との判定を行う
             '
-            Dim yx, yy, yw, yh As Double    ' 記述欄の位置
+            Dim yx, yy As Double    ' 記述欄の位置
             Dim by, bx As Double        ' マウスボタンダウンの行列別の幅と高さ
             by = (Form1.corner_y(2) - Form1.corner_y(1)) / Val(Form1.TextBox8.Text)
             bx = (Form1.corner_x(4) - Form1.corner_x(1)) / Val(Form1.TextBox9.Text)
@@ -620,8 +607,6 @@ Public Class Form6
         iof = GetAsyncKeyState(Keys.RControlKey)
         mouse_shft_down_width = 0
         If shel = True Then
-            Dim wwc As Double = kijutu_waku_sinki_x2 - kijutu_waku_sinki_x1
-            Dim wwh As Double = kijutu_waku_sinki_y2 - kijutu_waku_sinki_y1
             '
             '   グループマークの場合の処理を行う
             '
@@ -654,7 +639,6 @@ Public Class Form6
             '
             '   記述マークの場合の処理を行う
             '
-            Dim ty1, tx1, ty2, tx2 As Integer
             If (yohaku_nai(e.X, e.Y, "move") = False Or yohaku_nai(e.X, kijutu_waku_sinki_y1, "move") = False) And mouse_down = True Then
                 pctSource00.Refresh()
                 Exit Sub
@@ -908,8 +892,7 @@ Public Class Form6
     Private Sub pctSource00_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles pctSource00.MouseUp
         Const max_number_of_groupe_cells = 333
         Dim groupe_cells(max_number_of_groupe_cells, 3) As Integer
-        Dim groupes_cells(20) As Integer
-        Dim ii, jj, kk, ll, mm, ncell, nfirst, nend, k0, msgbox_buff As Integer
+        Dim ii, jj, kk, ll, ncell, nfirst, nend, k0, msgbox_buff As Integer
         Dim str_array As String
         Dim res As DialogResult
         Dim n As Integer = Val(Form1.TextBox13.Text) - 3
@@ -1460,7 +1443,6 @@ Public Class Form6
     ''' </summary>
     Private Sub Set_a_point_for_all()
         Dim l_str As String
-        Dim hurehyou As String
         Dim hureten As Integer
         Dim jj As Integer = 0
         Dim ii As Integer
