@@ -350,9 +350,8 @@ jp:
         Dialog3.Label1.Text = dlg_message
 
         LinkLabel13.Enabled = True
-        ' -2 is HWND_NOTOPMOST, and 67 combines SWP_NOSIZE, SWP_NOMOVE and SWP_SHOWWINDOW. The
-        ' form keeps its size and place and only leaves the topmost order before the dialog opens.
-        SetWindowPos(Me.Handle.ToInt32(), -2, 0, 0, 0, 0, 67)
+        ' The form keeps its size and place and only leaves the topmost order before the dialog opens.
+        SetWindowPos(Me.Handle.ToInt32(), HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_SHOWWINDOW)
         bmp = pctSource.Image
         pctSource.Refresh()
         Dim ret As DialogResult         '戻り値格納(Form1・Dialog3 間通信用)

@@ -772,7 +772,7 @@ Exit_Sub:
 
         ' -2 is HWND_NOTOPMOST, and the flags are SWP_NOSIZE, SWP_NOMOVE and SWP_SHOWWINDOW. The
         ' form leaves the topmost band while the helper runs.
-        SetWindowPos(Me.Handle.ToInt32(), -2, 0, 0, 0, 0, &H1 Or &H2 Or &H40)
+        SetWindowPos(Me.Handle.ToInt32(), HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_SHOWWINDOW)
 
         If file_syu = "pdf" Then
             Dim pc As String = My.Computer.Info.OSFullName
@@ -804,7 +804,7 @@ Exit_Sub:
         ' The fields are joined by commas with a leading comma, as ",file,true|false,folder", and
         ' nothing is quoted.
         myProcess.StartInfo.Arguments = "," & hairetu_image & "," & seikai_or_not_flg & "," & out_folder & "\" & "tmp" & Str(ee).Trim
-        SetWindowPos(Me.Handle.ToInt32(), -2, 0, 0, 0, 0, &H1 Or &H2 Or &H40)
+        SetWindowPos(Me.Handle.ToInt32(), HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_SHOWWINDOW)
         myProcess.Start()
         ' This blocks the UI thread until the helper exits.
         myProcess.WaitForExit()
@@ -812,7 +812,7 @@ Exit_Sub:
         Me.Enabled = True
         myProcess.Dispose()
         ' Only SWP_NOSIZE is given here, so the window becomes topmost and is also moved to 0,0.
-        SetWindowPos(Me.Handle.ToInt32(), -1, 0, 0, 0, 0, &H1)
+        SetWindowPos(Me.Handle.ToInt32(), HWND_TOPMOST, 0, 0, 0, 0, SWP_NOSIZE)
 
         FileClose()
 
@@ -845,11 +845,11 @@ Exit_Sub:
             Loop
             retCode = cnt
             FileClose()
-            SetWindowPos(Me.Handle.ToInt32(), -2, 0, 0, 0, 0, &H1 Or &H2 Or &H40)
+            SetWindowPos(Me.Handle.ToInt32(), HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_SHOWWINDOW)
             multiimage_to_img = retCode
         Else
             MsgBox("pdfを画像に変換できませんでした。001")
-            SetWindowPos(Me.Handle.ToInt32(), -2, 0, 0, 0, 0, &H1 Or &H2 Or &H40)
+            SetWindowPos(Me.Handle.ToInt32(), HWND_NOTOPMOST, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_SHOWWINDOW)
 
             multiimage_to_img = 0
         End If
