@@ -709,7 +709,7 @@ read_err:
 
 
 				If Mid(s, x, 1) = "1" Then
-					g.FillRectangle(Brushes.DeepSkyBlue, border_pos, y_pos, CInt(w), h)
+					g.FillRectangle(Brushes.DeepSkyBlue, border_pos, y_pos, w, h)
 				Else
 					g.DrawRectangle(Pens.LightGray, border_pos, y_pos, w, h)
 				End If
@@ -779,7 +779,7 @@ read_err:
 			Next
 		Next
 
-		pctSource.Image = CType(bmp, Image)
+		pctSource.Image = bmp
 	End Sub
 	Private Sub draw_seikai_img9()
 		Dim g As Graphics
@@ -872,7 +872,7 @@ read_err:
 
 
 				If Mid(s, x, 1) = "1" Then
-					g.FillRectangle(Brushes.DeepSkyBlue, x_pos, y_pos, CInt(w), h)
+					g.FillRectangle(Brushes.DeepSkyBlue, x_pos, y_pos, w, h)
 				Else
 					g.DrawRectangle(Pens.LightGray, x_pos, y_pos, w, h)
 

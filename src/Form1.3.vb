@@ -374,7 +374,7 @@ Partial Class Form1
         End If
         '数定値はまだ得られていない
         Dim i As Double
-        i = CDbl(cell_x)
+        i = cell_x
         region = 1
         ' Boundary cells split unevenly: cell_x equal to half goes right, and cell_y equal to half
         ' stays in the top region on the left but goes to the bottom region on the right.
@@ -467,7 +467,7 @@ Partial Class Form1
             Exit Sub
         End If
         '数定値はまだ得られていない
-        i = CDbl(cell_x)
+        i = cell_x
         region = 1
         If cell_x < hyou_yoko_su / 2 Then
             If cell_y > hyou_tate_su / 2 Then

@@ -170,7 +170,7 @@ Partial Friend Class Form1
             hh = bmp.Height
             Dim shin As Double
 
-            shin = Math.Sqrt(CDbl(xx * xx + hh * hh))
+            shin = Math.Sqrt(xx * xx + hh * hh)
 
             '色具合をつかむ
             Dim test As Integer
@@ -200,7 +200,7 @@ Partial Friend Class Form1
         Dim hp As Double        '高さ増分
         ' Walks the main diagonal from the top-left corner in unit steps. The unit direction (xp,
         ' hp) means step k lands at distance k from the origin.
-        shin_d = Math.Sqrt(CDbl(xx * xx + hh * hh))
+        shin_d = Math.Sqrt(xx * xx + hh * hh)
         hp = hh / shin_d
         xp = xx / shin_d
 
