@@ -88,10 +88,9 @@ Partial Friend Class Form1
         Dim hozonbasho As String
         hozonbasho = RTrim(LTrim(Form3.TextBox2.Text))
 
-        Dim AmRd As Integer
         FileClose(1)
 
-        If old_hozonbasho <> hozonbasho And AmRd = 0 Then
+        If old_hozonbasho <> hozonbasho Then
             ' RmDir removes only an empty folder; a folder that still holds files raises an error
             ' here.
             If Directory.Exists(old_hozonbasho) Then RmDir(old_hozonbasho)

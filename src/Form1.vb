@@ -591,9 +591,8 @@ fin:
         '***************************************
         'マーくんまとめフォルダーの存在チェック
         '***************************************
-        Dim dri As String = folder_name
-        If Directory.Exists(dri) Then
-            If Directory.GetDirectories(dri).Length + Directory.GetFiles(dri).Length = 0 Then
+        If Directory.Exists(folder_name) Then
+            If Directory.GetDirectories(folder_name).Length + Directory.GetFiles(folder_name).Length = 0 Then
                 Return "空"
             Else
                 Return "空でない"
