@@ -736,26 +736,29 @@ fin:
         lI = ret_i
     End Function
 
-    ''' <summary>
-    ''' True shows the image panel and progress bar and hides the setup controls; False does the
-    ''' reverse.
-    ''' </summary>
     ' Under Mono every other running program is named after the runtime (mono-sgen), so the
     ' double-start check in Form1_Shown also counts the command lines in /proc in which the same
     ' runtime runs this file.
     Private Function running_copies() As Integer
         Dim n As Integer = 0
         Dim a() As String
+        If Not File.Exists("/proc/self/cmdline") Then Return 0 ' no /proc: no copy can be read
+        Dim runtime As String = File.ReadAllText("/proc/self/cmdline").Split(Chr(0))(0)
+        Dim exe As String = Path.GetFileName(Application.ExecutablePath)
         For Each p As Process In Process.GetProcesses()
             Try
                 a = File.ReadAllText("/proc/" & p.Id & "/cmdline").Split(Chr(0))
-                If a(0) = File.ReadAllText("/proc/self/cmdline").Split(Chr(0))(0) And a.Any(Function(x) Path.GetFileName(x) = Path.GetFileName(Application.ExecutablePath)) Then n = n + 1
+                If a(0) = runtime And a.Any(Function(x) Path.GetFileName(x) = exe) Then n = n + 1
             Catch
             End Try
         Next
         Return n
     End Function
 
+    ''' <summary>
+    ''' True shows the image panel and progress bar and hides the setup controls; False does the
+    ''' reverse.
+    ''' </summary>
     Private Sub disp_seikai_set(___flg As Boolean)
         Panel1.Visible = ___flg
         PictureBox5.Visible = Not (___flg)
